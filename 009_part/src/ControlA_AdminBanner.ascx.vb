@@ -1,0 +1,4 @@
+Partial Class ControlA_AdminBanner
+    Inherits System.Web.UI.UserControl
+
+End Class

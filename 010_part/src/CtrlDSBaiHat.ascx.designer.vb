@@ -1,0 +1,29 @@
+Partial Public Class norbeno_ControlA_CtrlDSBaiHat
+
+    '''<summary>
+    '''Aler control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Aler As Global.System.Web.UI.HtmlControls.HtmlGenericControl
+
+    '''<summary>
+    '''gioithieuCTy control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents gioithieuCTy As Global.System.Web.UI.HtmlControls.HtmlAnchor
+
+    '''<summary>
+    '''DSSP control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents DSSP As Global.System.Web.UI.HtmlControls.HtmlGenericControl
+End Class
