@@ -1,4 +1,3 @@
-Imports syvaza.string
 Imports System.Data
 Partial Class sybenex_Control_CtrlKhachHang
     Inherits System.Web.UI.UserControl
@@ -14,7 +13,7 @@ Partial Class sybenex_Control_CtrlKhachHang
             Dim i As Integer = 0
             Dim listSubMenu As String = ""
 
-            ds = New syvaza.data.Connector().getDataDS(strSQL, Nothing, False)
+            ds = New Connector().getDataDS(strSQL, Nothing, False)
             For Each dtRow As DataRow In ds.Tables(0).Rows
 
                 listSubMenu &= "<p align=center><img src='upload/" & dtRow("images") & "' style='border:1px solid #ccc' ></p>"
@@ -23,7 +22,7 @@ Partial Class sybenex_Control_CtrlKhachHang
             ListKH.InnerHtml = listSubMenu
         Else
             If IsNumeric(Request("id")) Then
-                ds = New syvaza.data.Connector().getDataDS("select * from tblOthers where id=" + Request("id"), Nothing, False)
+                ds = New Connector().getDataDS("select * from tblOthers where id=" + Request("id"), Nothing, False)
                 If ds.Tables(0).Rows.Count > 0 Then
                     txtName.InnerHtml = ds.Tables(0).Rows(0).Item("title")
                     sPass = ds.Tables(0).Rows(0).Item("content")
@@ -36,7 +35,7 @@ Partial Class sybenex_Control_CtrlKhachHang
                     strSQL = "select * from tblOthers where Status=6 and id_store=1 order by Id desc "
                     Dim i As Integer = 0
                     Dim listSubMenu As String = ""
-                    ds = New syvaza.data.Connector().getDataDS(strSQL, Nothing, False)
+                    ds = New Connector().getDataDS(strSQL, Nothing, False)
                     listSubMenu = "<table class='tblListKH' border=0 align=center>"
                     listSubMenu += "<tr ><th colspan='2' align=center style='font-size:14px'>Danh sách khách hàng</th></tr>"
                     listSubMenu += "<tr class='trTitleKH'><td align=center height=30>STT</td><td ><a>Tên khách hàng</a></td></tr>"

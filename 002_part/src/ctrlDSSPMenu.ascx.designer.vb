@@ -1,4 +1,4 @@
-Partial Class jallevio_Control_ctrlDSSPMenu
+Partial Public Class jallevio_Control_ctrlDSSPMenu
 
     '''<summary>
     '''aSP control.

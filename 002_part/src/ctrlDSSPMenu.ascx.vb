@@ -213,7 +213,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             sSQL = ""
             sSQL = "select * from tblglobal where id_parents=" & Id_Global & " and id_store=" & Id_Stores
             Dim cls As New Connector
-            ds = cls.getDataDS(sSQL)
+            ds = cls.getDataDS(sSQL, Nothing, False)
             dt = ds.Tables(0)
 
             page_size = dt.Rows.Count
@@ -545,7 +545,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
 
                 strSQL = "select top 1 * from tblproduct where id_global=" & DT.Rows(j).Item("id").ToString
 
-                eS = New Connector().getDataDS(strSQL)
+                eS = New Connector().getDataDS(strSQL, Nothing, False)
 
                 If eS.Tables(0).Rows.Count > 0 Then
                     img = Id_Stores & "/sanpham/" & eS.Tables(0).Rows(0).Item("image").ToString

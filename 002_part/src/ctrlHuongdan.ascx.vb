@@ -1,5 +1,5 @@
 Imports System.Data
-Class KH_Control_CtrlHuongdan
+Public Class KH_Control_CtrlHuongdan
     Inherits System.Web.UI.UserControl
     Protected WithEvents aDV As System.Web.UI.HtmlControls.HtmlAnchor
     Protected WithEvents DaiLy As System.Web.UI.HtmlControls.HtmlGenericControl

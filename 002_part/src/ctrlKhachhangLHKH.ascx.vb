@@ -1,4 +1,3 @@
-Imports thanh.Web
 Imports System.Data.SqlClient
 
 ''' <summary>
@@ -303,7 +302,7 @@ Public Class store_solredex1_ctrlKhachhangLHKH
     ''' reported first, and empty fields are only reported once the code matches.
     ''' </summary>
     Protected Sub btnSend_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.ServerClick
-        Dim con As New cls1()
+        Dim con As New cls1KH3()
         Try
             ' No code in the session means it was never created, has expired or was already used.
             ' The form is hidden until a new code is made.

@@ -1,4 +1,4 @@
-Partial Class store_solredex1_ctrlTinTucKH
+Partial Public Class store_solredex1_ctrlTinTucKH
 
     '''<summary>
     '''aNews control.

@@ -1,7 +1,6 @@
 Imports System.Data
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports clsFuntion
 Imports System.Collections
 
 Partial Class store_solredex1_ctrlTinTucKH

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Convert
-Class store_solredex1_ctrlTuyenDungKH
+Public Class store_solredex1_ctrlTuyenDungKH
     Inherits System.Web.UI.UserControl
     Protected WithEvents aDV As System.Web.UI.HtmlControls.HtmlAnchor
     Protected WithEvents TuyenDung As System.Web.UI.HtmlControls.HtmlGenericControl

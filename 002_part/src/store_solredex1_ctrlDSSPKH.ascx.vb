@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Data
 Imports System.Configuration
-Imports thanh.Connector
 
 Partial Class store_solredex1_ctrlDSSPKH
     Inherits System.Web.UI.UserControl

@@ -115,7 +115,7 @@ Public Class admin_aspx
     <DebuggerNonUserCode()> _
     Private Function __BuildControlBQ() As HtmlGenericControl
         Dim __ctrl As New HtmlGenericControl("P")
-        Me.BQ = __ctrl
+        Me.Copyright = __ctrl
         CType(__ctrl, IAttributeAccessor).SetAttribute("class", "copyright")
         __ctrl.ID = "BQ"
         Return __ctrl
@@ -124,7 +124,7 @@ Public Class admin_aspx
     <DebuggerNonUserCode()> _
     Private Function __BuildControlf() As HtmlForm
         Dim form As New HtmlForm()
-        Me.f = form
+        Me.PageForm = form
         form.ID = "f"
         form.Name = "f"
         Dim header As Global.ASP.controla_ctrlheaderkhadmin_ascx

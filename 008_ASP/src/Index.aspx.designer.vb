@@ -155,7 +155,7 @@ Public Class index_aspx
     <DebuggerNonUserCode()> _
     Private Function __BuildControlBQ() As HtmlGenericControl
         Dim __ctrl As New HtmlGenericControl("P")
-        Me.BQ = __ctrl
+        Me.BannerControl = __ctrl
         CType(__ctrl, IAttributeAccessor).SetAttribute("class", "copyright")
         __ctrl.ID = "BQ"
         Return __ctrl
@@ -164,7 +164,7 @@ Public Class index_aspx
     <DebuggerNonUserCode()> _
     Private Function __BuildControlf() As HtmlForm
         Dim form As New HtmlForm()
-        Me.f = form
+        Me.MainForm = form
         form.ID = "f"
         form.Name = "f"
         Dim header, left, body, right As PlaceHolder

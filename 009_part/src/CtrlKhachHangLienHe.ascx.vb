@@ -1,10 +1,9 @@
 Imports System.Data.SqlClient
-Imports Connect_KH3
 Imports System.Web
 Imports System.Web.Util
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports Commenfunctions_KH3
+Imports FnKH3
 
 Partial Public Class ControlA_CtrlKhachHangLienHe
     Inherits System.Web.UI.UserControl

@@ -1,4 +1,3 @@
-Imports BingAsp
 Imports System.Collections
 Imports System.Web.Caching
 

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Public Class ControlA_AdminBanner
+Public Class ControlA_AdminBannerPage
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

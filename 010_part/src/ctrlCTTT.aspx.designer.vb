@@ -1,4 +1,4 @@
-Partial Public Class store_Admin_ctrlCTTT
+Partial Public Class store_Admin_ctrlCTTTPage
 
     '''<summary>
     '''tdAler control.

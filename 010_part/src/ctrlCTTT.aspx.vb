@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports FreeTextBoxControls
 Imports System.IO
 
-Public Class store_Admin_ctrlCTTT
+Public Class store_Admin_ctrlCTTTPage
     Inherits System.Web.UI.Page
 #Region " khai bao bien trong code"
     Dim cConn As New clsConnectKH3

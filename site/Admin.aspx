@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.admin_aspx in bin/App.dll --%>

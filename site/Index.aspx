@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.index_aspx in bin/App.dll --%>

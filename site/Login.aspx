@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.login_aspx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.zoompic_aspx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlbanggia_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlchitietkh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlgiaiphap_aspx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlgiohangkh_ascx in bin/App.dll --%>

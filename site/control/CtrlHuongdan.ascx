@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlhuongdan_ascx in bin/App.dll --%>

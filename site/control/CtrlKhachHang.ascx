@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlkhachhang_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlmuahangkh_ascx in bin/App.dll --%>

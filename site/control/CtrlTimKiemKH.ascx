@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrltimkiemkh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrldsspkh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrldsspmenu_ascx in bin/App.dll --%>

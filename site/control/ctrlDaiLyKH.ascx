@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrldailykh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrldichvukh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlgioithieukh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlheaderkh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlhomekh_ascx in bin/App.dll --%>

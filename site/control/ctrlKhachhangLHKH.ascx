@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlkhachhanglhkh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlkhuyenmaikh_ascx in bin/App.dll --%>

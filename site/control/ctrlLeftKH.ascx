@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlleftkh_ascx in bin/App.dll --%>

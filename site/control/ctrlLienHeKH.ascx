@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrllienhekh_ascx in bin/App.dll --%>

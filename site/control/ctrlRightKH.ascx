@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrlrightkh_ascx in bin/App.dll --%>

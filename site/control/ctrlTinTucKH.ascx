@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrltintuckh_ascx in bin/App.dll --%>

@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.control_ctrltuyendungkh_ascx in bin/App.dll --%>

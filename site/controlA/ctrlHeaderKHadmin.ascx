@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.controla_ctrlheaderkhadmin_ascx in bin/App.dll --%>

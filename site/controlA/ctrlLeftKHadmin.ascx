@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.controla_ctrlleftkhadmin_ascx in bin/App.dll --%>

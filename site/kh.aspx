@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.kh_aspx in bin/App.dll --%>

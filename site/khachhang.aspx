@@ -1,0 +1,1 @@
+<%-- precompiled: ASP.khachhang_aspx in bin/App.dll --%>

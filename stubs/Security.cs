@@ -1,0 +1,12 @@
+// Stand-in for the Security helper that 011_part's clsConnect uses to decrypt its TripleDES-encrypted
+// connection string. The owner forbids a working decoder in this project, so it refuses with a clear
+// exception. Nothing else in the program uses 011_part.
+using System;
+
+public static class Security
+{
+    public static string Decrypt_TripleDES(string cipherText)
+    {
+        throw new NotSupportedException("Security.Decrypt_TripleDES: the encrypted connection string is not decoded in this build.");
+    }
+}

@@ -1,0 +1,27 @@
+Imports System.Net
+Imports Xunit
+
+Public Class PagesTests
+    <Fact>
+    Public Sub ZoomPicShowsTheRequestedPicture()
+        Dim response = GetPage(NewBrowser(), "ZoomPic.aspx?Pic=a.jpg")
+        Assert.Equal(HttpStatusCode.OK, response.StatusCode)
+        Assert.Contains("id='image1' src=""/sanpham/a.jpg""", Text(response))
+    End Sub
+
+    <Theory>
+    <InlineData("khachhang.aspx")>
+    <InlineData("ExternalRedirectPage.aspx")>
+    Public Sub PartnerPagesRedirect(page As String)
+        Dim response = GetPage(NewBrowser(), page)
+        Assert.Equal(HttpStatusCode.Found, response.StatusCode)
+        Assert.Equal("http://www.partner-site.example", response.Headers.Location.OriginalString)
+    End Sub
+
+    <Fact>
+    Public Sub KhAnswersWithItsForm()
+        Dim response = GetPage(NewBrowser(), "kh.aspx")
+        Assert.Equal(HttpStatusCode.OK, response.StatusCode)
+        Assert.Contains("id=""form1""", Text(response))
+    End Sub
+End Class
