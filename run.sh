@@ -9,8 +9,24 @@ FCGI_PORT=${FCGI_PORT:-9000}
 RUN=$ROOT/.run
 mkdir -p "$RUN"
 
+DB_PORT=14330
+
 build() {
   dotnet build App/App.vbproj -c Release -nologo -v q
+  dotnet build stubs/SqlServerStandIn -c Release -nologo -v q
+}
+
+# The SQL Server stand-in (stubs/SqlServerStandIn) on 127.0.0.1:14330, as Web.config names it.
+start_db() {
+  dotnet stubs/SqlServerStandIn/bin/Release/net10.0/SqlServerStandIn.dll --port $DB_PORT \
+    --schema site/App_Data/schema.sql --db "$1" > "$RUN/db.log" 2>&1 &
+  echo $! > "$RUN/db.pid.bg"
+  for _ in $(seq 1 60); do
+    grep -q "^listening" "$RUN/db.log" && return 0
+    sleep 0.5
+  done
+  echo "the database stand-in did not start; see $RUN/db.log" >&2
+  return 1
 }
 
 start_site() {
@@ -62,6 +78,7 @@ case "${1:-}" in
   start)
     build
     trap stop_all EXIT INT TERM
+    start_db data/shop.db
     start_site
     echo "The site is at http://127.0.0.1:$SITE_PORT/Index.aspx (admin: http://127.0.0.1:$SITE_PORT/Admin.aspx)"
     wait
@@ -70,6 +87,8 @@ case "${1:-}" in
     build
     dotnet build tests/SiteTests -c Release -nologo -v q
     trap stop_all EXIT INT TERM
+    rm -f data/test.db
+    start_db data/test.db
     start_site
     SITE_URL=http://127.0.0.1:$SITE_PORT dotnet test tests/SiteTests -c Release --no-build --logger "console;verbosity=normal" 2>&1 | tee "$RUN/test.log"
     ;;

@@ -1,4 +1,4 @@
-Partial Public Class kh
+Public Class kh
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

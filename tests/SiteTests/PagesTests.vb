@@ -3,6 +3,19 @@ Imports Xunit
 
 Public Class PagesTests
     <Fact>
+    Public Sub IndexIsServedWithItsFrame()
+        Dim response = GetPage(NewBrowser(), "Index.aspx")
+        Assert.Equal(HttpStatusCode.OK, response.StatusCode)
+        Dim page = Text(response)
+        Assert.Contains("<form method=""post"" action=""Index.aspx"" id=""f"">", page)
+        Assert.Contains("id=""ctl01_TopBanner""", page) ' header
+        Assert.Contains("id=""ctl02_DMSP""", page) ' left column
+        Assert.Contains("id=""ctl03_Support""", page) ' right column
+        Assert.Contains("id=""ctl04_BannerMiddle""", page) ' home page body
+        Assert.Contains("id=""BQ""", page)
+    End Sub
+
+    <Fact>
     Public Sub ZoomPicShowsTheRequestedPicture()
         Dim response = GetPage(NewBrowser(), "ZoomPic.aspx?Pic=a.jpg")
         Assert.Equal(HttpStatusCode.OK, response.StatusCode)
