@@ -99,6 +99,7 @@ Public Class KH_Admin
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The timeout is in minutes.
         Session.Timeout = 100
+        ClientScript.RegisterClientScriptInclude("admin", "controlA/admin.js")
         Dim updateSQL As Boolean = False
 
         ' CDbl runs here before CheckId, so a non-numeric lng raises an exception at this point.
