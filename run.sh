@@ -43,6 +43,7 @@ http {
   client_body_temp_path $RUN/nginx; fastcgi_temp_path $RUN/nginx; proxy_temp_path $RUN/nginx;
   uwsgi_temp_path $RUN/nginx; scgi_temp_path $RUN/nginx;
   access_log off;
+  charset utf-8;
   client_max_body_size 200m;
   include /etc/nginx/mime.types;
   server {
