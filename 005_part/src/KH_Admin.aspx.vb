@@ -100,6 +100,7 @@ Public Class KH_Admin
         ' The timeout is in minutes.
         Session.Timeout = 100
         ClientScript.RegisterClientScriptInclude("admin", "controlA/admin.js")
+        ClientScript.RegisterClientScriptInclude("shop", "control/shop.js")
         Dim updateSQL As Boolean = False
 
         ' CDbl runs here before CheckId, so a non-numeric lng raises an exception at this point.
