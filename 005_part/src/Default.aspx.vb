@@ -127,6 +127,7 @@ Partial Class Index
     End Function
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ClientScript.RegisterClientScriptInclude("shop", "control/shop.js")
         If Not CheckId() Then
             Exit Sub
         End If
@@ -251,6 +252,9 @@ Partial Class Index
                     ischeck = 1
                 ElseIf sPage = "KHLH" Then
                     tmpCtrl = Page.LoadControl("control/CtrlKhachHangLHKH.ascx")
+                    ischeck = 1
+                ElseIf sPage = "RC" Then
+                    tmpCtrl = Page.LoadControl("control/CtrlTuyenDungKH.ascx")
                     ischeck = 1
                 End If
             End If
