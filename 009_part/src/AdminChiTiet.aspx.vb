@@ -60,7 +60,7 @@ Public Class store_solredex1_AdminChiTiet
             Id_Stores = Session("admin")
         End If
         sFolderPic = Server.MapPath(".") & "/" & Id_Stores & "/sanpham/"
-        sFolderPic = sFolderPic.Replace("\controlA", "")
+        sFolderPic = sFolderPic.Replace(Path.DirectorySeparatorChar & "controlA", "")
         Dim arrPath As New ArrayList
         arrPath = CType(Session("PathFolder"), ArrayList)
         FreeTextBox1.ImageGalleryPath = arrPath.Item(1) & "/sanpham"

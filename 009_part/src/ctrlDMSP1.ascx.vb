@@ -89,7 +89,7 @@ Public Class store_Admin_ctrlDMSP1
             dv = New DataView(dtMain)
             DataList1.DataSource = dv
             DataList1.DataBind()
-            AddCountPage((dt.Rows.Count - 1), iSelect - 1, iPagesize)
+            AddCountPage(dt.Rows.Count, iSelect - 1, iPagesize)
             Return str
         Catch ex As Exception
             Return ""
