@@ -318,9 +318,8 @@ Partial Class store_solredex1_CtrlChiTietKH
         txtK.Text = ""
         Session("CaptchaImageText") = GenerateRandomCode(5) 'Lưu lại mã sẽ hiển thị
         imgK.Src = "../JpegImage.aspx" 'Hiển thị captcha bằng tạo ảnh
-        ' The rendered client id used here differs from the one in btnSend_ServerClick; both
-        ' change if the control's naming container changes.
-        Alert.InnerHtml = "<script>document.getElementById(""ctl01_divSendData"").style.display='';</script>"
+        ' The script reopens the order form after the postback.
+        Alert.InnerHtml = "<script>document.getElementById(""" & divSendData.ClientID & """).style.display='';</script>"
     End Sub
     ''' <summary>
     ''' lng=1 or language style 2 selects English, lng=2 or style 5 selects Chinese; anything else
@@ -447,9 +446,8 @@ Partial Class store_solredex1_CtrlChiTietKH
                     Session("CaptchaImageText") = GenerateRandomCode(5) 'Lưu lại mã sẽ hiển thị
                     imgK.Src = "../JpegImage.aspx" 'Hiển thị captcha bằng tạo ảnh
                     Alert.InnerHtml = AlertMessage("Mã kiểm tra không hợp lệ.")
-                    ' The script reopens the order form by its rendered client id; renaming this
-                    ' control or its container changes that id.
-                    tdStore.InnerHtml = "<script>document.getElementById(""CtrlChiTiet1_divSendData"").style.display='';</script>"
+                    ' The script reopens the order form by its rendered client id.
+                    tdStore.InnerHtml = "<script>document.getElementById(""" & divSendData.ClientID & """).style.display='';</script>"
 
                     Return
                 End If
@@ -460,13 +458,13 @@ Partial Class store_solredex1_CtrlChiTietKH
                 txtK.Text = ""
                 Session("CaptchaImageText") = GenerateRandomCode(5) 'Lưu lại mã sẽ hiển thị
                 imgK.Src = "../JpegImage.aspx" 'Hiển thị captcha bằng tạo ảnh
-                tdStore.InnerHtml = "<script>document.getElementById(""CtrlChiTiet1_divSendData"").style.display='';</script>"
+                tdStore.InnerHtml = "<script>document.getElementById(""" & divSendData.ClientID & """).style.display='';</script>"
             ElseIf iError = 1 Then
                 Alert.InnerHtml = AlertMessage("Số ký tự gởi vượt giới hạn cho phép (<=1500 ký tự).")
                 txtK.Text = ""
                 Session("CaptchaImageText") = GenerateRandomCode(5) 'Lưu lại mã sẽ hiển thị
                 imgK.Src = "../JpegImage.aspx" 'Hiển thị captcha bằng tạo ảnh
-                tdStore.InnerHtml = "<script>document.getElementById(""CtrlChiTiet1_divSendData"").style.display='';</script>"
+                tdStore.InnerHtml = "<script>document.getElementById(""" & divSendData.ClientID & """).style.display='';</script>"
             ElseIf iError = 2 Then
                 Alert.InnerHtml = AlertMessage("Bạn đã gởi thông tin hoàn tất.")
             End If
@@ -559,6 +557,7 @@ Partial Class store_solredex1_CtrlChiTietKH
                 strUrlZoom = "ZoomPic.aspx?pic=" & V2(ds.Tables(0).Rows(0)("Id"))
                 TT += "<div class='zoom'><A target=_blank href='" & strUrlZoom & "'>Ảnh gốc</a>"
                 Dim str1 As String = Server.MapPath(".") & "/store/" & Id_StoreTemp & "/shop.xml"
+                If Dir(str1) <> "" Then TT &= " <a href='javascript:OpenStore()'>Mua hàng</a>"
 
                 TT &= "</div>"
             End If

@@ -12,6 +12,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Alert.InnerHtml = ""
+        plhGioHang.Visible = True
         Id_Stores = Session("index")
         hUrl.Value = "<a target=_blank href='" & FnKH3.GetPathHost() & "?lng=" & Id_Stores & "&L=ChiTietSP&DMSP="
         btn_Back.Attributes.Remove("onclick")

@@ -439,7 +439,7 @@ Partial Class store_solredex1_ctrlDSSPKH
                 StrDisplay += "<table width='100%'>"
                 StrDisplay += "<tr>"
 
-                Dim xem As String = "store/solredex1/ZoomPic.aspx?iPic=" & DT.Rows(k).Item("id").ToString()
+                Dim xem As String = "ZoomPic.aspx?Pic=" & Server.UrlEncode(DT.Rows(k).Item("Image").ToString())
                 StrDisplay += "<td width='100%' height=100 class='imaborder1'>"
                 StrDisplay += "<a onclick=""viewproduct('Product','" & xem & "'); return false;"" href='javascript:void(0)'>"
 

@@ -162,10 +162,8 @@ Public Class control_ctrlheaderkh_ascx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "searchbox")
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf &
-            vbTab & "<form action=""view.aspx?view=search&m=14&p=1&s=4&v=1&design=-1"" method=""post"">" & vbCrLf &
             vbTab & "<input name=""keyword"" type=""text"" value=""tìm kiếm"" onBlur=""if(this.value=='') this.value='tìm kiếm';"" onFocus=""if(this.value =='tìm kiếm' ) this.value='';""  />" & vbCrLf &
-            vbTab & "<input type=""submit"" value=""Tìm"" />" & vbCrLf &
-            vbTab & "</form>" & vbCrLf &
+            vbTab & "<input type=""submit"" value=""Tìm"" onclick=""window.location='Index.aspx?L=Search&k='+encodeURIComponent(this.form.keyword.value);return false;"" />" & vbCrLf &
             vbTab))
         Return ctrl
     End Function
