@@ -94,7 +94,7 @@ Public Class store_Admin_ctrlGiohang1
             Dim objView As Object = New DataView(dtList)
             DataList1.DataSource = objView
             DataList1.DataBind()
-            AddCountPage(dt.Rows.Count - 1, iSelect - 1, iPagesize)
+            AddCountPage(dt.Rows.Count, iSelect - 1, iPagesize)
             Return sList
         Catch ex As Exception
             Return ""

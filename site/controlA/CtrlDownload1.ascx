@@ -1,0 +1,9 @@
+<%@ Control Language="C#" AutoEventWireup="false" Inherits="store_Admin_CtrlDownload1" %>
+<div id="Aler" runat="server"></div>
+<h3><a id="gioithieuCTy" runat="server">Tập tin tải về</a></h3>
+<table>
+  <tr><td>Tựa đề</td><td><input type="text" id="Title" runat="server" maxlength="255" /></td></tr>
+  <tr><td>Tập tin</td><td><input type="file" id="File" runat="server" /><input type="hidden" id="storeFile" runat="server" /></td></tr>
+  <tr><td></td><td><input type="submit" id="btnSave" runat="server" value="Cập nhật" /> <input type="button" value="Quay lại" onclick="Loadform('?L=DOWNLOAD')" /></td></tr>
+</table>
+<div id="Alert" runat="server" style="color:red"></div>
