@@ -62,6 +62,7 @@ Partial Class store_solredex1_ctrlGioiThieuKH
             Next
             col = col + "</table>"
             ltrListImg.Text = col
+            plhListImg.Visible = True
         Else
             ' With no rows the whole image strip is hidden.
             plhListImg.Visible = False

@@ -29,7 +29,7 @@ Public Class store_Admin_ctrlCTTTPage
         End If
         sFolderPic = Server.MapPath(".") & "/" & Id_Stores & "/TinTucSuKien/"
 
-        sFolderPic = sFolderPic.Replace("\controlA", "")
+        sFolderPic = sFolderPic.Replace(Path.DirectorySeparatorChar & "controlA", "")
 
         Dim arr As New ArrayList
         arr = Session("PathFolder")
