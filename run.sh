@@ -60,8 +60,11 @@ http {
 CONF
   nginx -c "$RUN/nginx.conf" &
   echo $! > "$RUN/nginx.pid.bg"
+  # The first request also takes the application's first Response.End (Index's answer to a malformed lng):
+  # under Mono that first one does not stop a page that calls it inside Try/Catch (the answer is a 500); later
+  # ones do. curl -f waits for a 200.
   for _ in $(seq 1 120); do
-    if curl -s -o /dev/null "http://127.0.0.1:$SITE_PORT/kh.aspx"; then return 0; fi
+    if curl -sf -o /dev/null "http://127.0.0.1:$SITE_PORT/Index.aspx?lng=x"; then return 0; fi
     sleep 1
   done
   echo "the site did not answer; see $RUN/fastcgi.log" >&2

@@ -4,10 +4,6 @@ Imports Xunit
 
 ' The admin catalogue (Admin.aspx?L=DM, DM1, DMSP, CTSP): categories, sub-categories and products of store 1.
 Public Class AdminCatalogueTests
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Private Shared Function NewCategory(parent As Integer, name As String, Optional position As Integer = 0) As Integer
         Scalar("insert into tblglobal (id_parents, id_store, catetitle, cateposition, status) values (@p0, 1, @p1, @p2, 0)", parent, name, position)
         Return CInt(Scalar("select id from tblglobal where catetitle = @p0", name))
@@ -18,42 +14,27 @@ Public Class AdminCatalogueTests
         Return CInt(Scalar("select id from tblproduct where name = @p0", name))
     End Function
 
-    ' The full name of the form field whose id ends with id (controls inside Admin.aspx get a prefix).
-    Private Shared Function Field(page As String, id As String) As String
-        Return Regex.Match(page, "name=""([^""]*\b" & id & ")""").Groups(1).Value
-    End Function
-
     ' The postback target of the first button named button after the text label.
     Private Shared Function Target(page As String, label As String, button As String) As String
         Return Regex.Match(page, Regex.Escape(label) & "[\s\S]*?__doPostBack\(&#39;([^&]*" & button & ")&#39;").Groups(1).Value
     End Function
 
-    Private Shared Function Hidden(page As String, name As String) As String
-        Return Net.WebUtility.HtmlDecode(Regex.Match(page, "name=""" & name & """[^>]*value=""([^""]*)""").Groups(1).Value)
-    End Function
-
-    ' Posts the page back with its view state and the given name/value pairs.
+    ' Posts the page back with its hidden fields and the given name/value pairs.
     Private Shared Function Post(browser As HttpClient, path As String, page As String, ParamArray pairs As String()) As String
-        Dim fields As New Dictionary(Of String, String) From {{"__VIEWSTATE", Hidden(page, "__VIEWSTATE")}, {"__EVENTVALIDATION", Hidden(page, "__EVENTVALIDATION")}}
+        Dim fields = HiddenFields(page)
         For i = 0 To pairs.Length - 1 Step 2
             fields(pairs(i)) = pairs(i + 1)
         Next
         Return Text(PostForm(browser, path, fields))
     End Function
 
-    ' Posts the product page (multipart) with its view state, fields and files.
+    ' Posts the product page (multipart) with its hidden fields, fields and files.
     Private Shared Function PostProduct(browser As HttpClient, path As String, page As String, fields As Dictionary(Of String, String), files As Dictionary(Of String, Byte())) As String
-        Dim content As New MultipartFormDataContent()
-        For Each name In {"__VIEWSTATE", "__EVENTVALIDATION"}
-            content.Add(New StringContent(Hidden(page, name)), name)
-        Next
+        Dim form = HiddenFields(page)
         For Each f In fields
-            content.Add(New StringContent(f.Value), f.Key)
+            form(f.Key) = f.Value
         Next
-        For Each f In files
-            content.Add(New ByteArrayContent(f.Value), f.Key, "hinh.png")
-        Next
-        Return Text(browser.PostAsync(path, content).GetAwaiter().GetResult())
+        Return Text(PostForm(browser, path, form, files.Select(Function(f) (f.Key, "hinh.png", f.Value))))
     End Function
 
     <Fact>
@@ -61,12 +42,12 @@ Public Class AdminCatalogueTests
         Dim browser = AdminBrowser()
         Dim name = Unique("Cap1")
         Dim page = Text(GetPage(browser, "Admin.aspx?L=DM"))
-        page = Post(browser, "Admin.aspx?L=DM", page, Field(page, "STT"), "99999", Field(page, "Ten"), name, Field(page, "btnSave"), "Thêm mới")
+        page = Post(browser, "Admin.aspx?L=DM", page, ControlName(page, "STT"), "99999", ControlName(page, "Ten"), name, ControlName(page, "btnSave"), "Thêm mới")
         Dim id = CInt(Scalar("select id from tblglobal where catetitle = @p0 and id_parents = 0 and id_store = 1", name))
         Assert.Contains(name & "</a>", page)
 
         page = Post(browser, "Admin.aspx?L=DM", page, "__EVENTTARGET", Target(page, name, "btnEditItem"))
-        page = Post(browser, "Admin.aspx?L=DM", page, Field(page, "stt"), "99998", Field(page, "name"), name & "x", "__EVENTTARGET", Target(page, "", "btnUpdate"))
+        page = Post(browser, "Admin.aspx?L=DM", page, ControlName(page, "stt"), "99998", ControlName(page, "name"), name & "x", "__EVENTTARGET", Target(page, "", "btnUpdate"))
         Assert.Equal(name & "x", CStr(Scalar("select catetitle from tblglobal where id = @p0 and cateposition = 99998", id)))
 
         NewCategory(id, Unique("Con"))
@@ -86,15 +67,15 @@ Public Class AdminCatalogueTests
         Next
         Dim name = Unique("Cap2")
         Dim page = Text(GetPage(browser, "Admin.aspx?L=DM1"))
-        page = Post(browser, "Admin.aspx?L=DM1", page, Field(page, "selDM"), parent.ToString(), Field(page, "STT"), "500", Field(page, "Ten"), name, Field(page, "btnSave"), "Thêm mới")
+        page = Post(browser, "Admin.aspx?L=DM1", page, ControlName(page, "selDM"), parent.ToString(), ControlName(page, "STT"), "500", ControlName(page, "Ten"), name, ControlName(page, "btnSave"), "Thêm mới")
         Dim id = CInt(Scalar("select id from tblglobal where catetitle = @p0 and id_parents = @p1", name, parent))
         Assert.Contains("Tổng số mẫu tin: 51", page)
         Assert.DoesNotContain(name & "</a>", page) ' 50 a page: the 51st is on page 2
-        page = Post(browser, "Admin.aspx?L=DM1", page, Field(page, "select2"), "2", "__EVENTTARGET", Field(page, "select2"))
+        page = Post(browser, "Admin.aspx?L=DM1", page, ControlName(page, "select2"), "2", "__EVENTTARGET", ControlName(page, "select2"))
         Assert.Contains(name & "</a>", page)
 
         page = Post(browser, "Admin.aspx?L=DM1", page, "__EVENTTARGET", Target(page, name, "btnEditItem"))
-        page = Post(browser, "Admin.aspx?L=DM1", page, Field(page, "stt"), "501", Field(page, "name"), name & "x", "__EVENTTARGET", Target(page, "", "btnUpdate"))
+        page = Post(browser, "Admin.aspx?L=DM1", page, ControlName(page, "stt"), "501", ControlName(page, "name"), name & "x", "__EVENTTARGET", Target(page, "", "btnUpdate"))
         Assert.Equal(name & "x", CStr(Scalar("select catetitle from tblglobal where id = @p0 and cateposition = 501", id)))
 
         Dim productId = NewProduct(id, Unique("SP"))
@@ -112,9 +93,9 @@ Public Class AdminCatalogueTests
         Dim parent = NewCategory(0, Unique("Cha"))
         Dim name = Unique("Cap2")
         Dim page = Text(GetPage(browser, "Admin.aspx?L=DM1"))
-        Dim result = Post(browser, "Admin.aspx?L=DM1", page, Field(page, "selDM"), parent.ToString(), Field(page, "STT"), "hai", Field(page, "Ten"), name, Field(page, "btnSave"), "Thêm mới")
+        Dim result = Post(browser, "Admin.aspx?L=DM1", page, ControlName(page, "selDM"), parent.ToString(), ControlName(page, "STT"), "hai", ControlName(page, "Ten"), name, ControlName(page, "btnSave"), "Thêm mới")
         Assert.Contains("Chưa nhập STT để sắp xếp", result)
-        result = Post(browser, "Admin.aspx?L=DM1", page, Field(page, "selDM"), parent.ToString(), Field(page, "STT"), "2", Field(page, "Ten"), "", Field(page, "btnSave"), "Thêm mới")
+        result = Post(browser, "Admin.aspx?L=DM1", page, ControlName(page, "selDM"), parent.ToString(), ControlName(page, "STT"), "2", ControlName(page, "Ten"), "", ControlName(page, "btnSave"), "Thêm mới")
         Assert.Contains("Chưa nhập tên.", result)
         Assert.Equal(0, CInt(Scalar("select count(*) from tblglobal where id_parents = @p0", parent)))
         Scalar("delete from tblglobal where id = @p0", parent)

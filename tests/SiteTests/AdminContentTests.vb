@@ -1,14 +1,9 @@
 Imports System.Net.Http
-Imports System.Text.RegularExpressions
 Imports Xunit
 
 ' Admin content (issue 7): what the admin saves through Admin.aspx and its iframe pages, seen on the storefront.
 Public Class AdminContentTests
     Private Shared ReadOnly Gif As Byte() = {&H47, &H49, &H46, &H38, &H39, &H61, 1, 0, 1, 0, 0, 0, 0, &H3B}
-
-    Private Shared Function Unique(prefix As String) As String
-        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
 
     ' GETs path, then posts its form back: its hidden fields, plus pairs of control id and value (the control's
     ' full name is read from the page), plus an optional file for the control fileId (multipart).
@@ -16,25 +11,11 @@ Public Class AdminContentTests
                                  Optional file As Byte() = Nothing, Optional fileName As String = "hinh.gif",
                                  Optional pairs As String() = Nothing) As String
         Dim page = Text(GetPage(browser, path))
-        Dim fields As New Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(page, "<input type=""hidden"" name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
-            fields(m.Groups(1).Value) = Net.WebUtility.HtmlDecode(m.Groups(2).Value)
-        Next
+        Dim fields = HiddenFields(page)
         For i = 0 To If(pairs, {}).Length - 1 Step 2
-            fields(Name(page, pairs(i))) = pairs(i + 1)
+            fields(ControlName(page, pairs(i))) = pairs(i + 1)
         Next
-        If file Is Nothing Then Return Text(PostForm(browser, path, fields))
-        Using content As New MultipartFormDataContent()
-            For Each f In fields
-                content.Add(New StringContent(f.Value), """" & f.Key & """")
-            Next
-            content.Add(New ByteArrayContent(file), """" & Name(page, fileId) & """", """" & fileName & """")
-            Return Text(browser.PostAsync(path, content).GetAwaiter().GetResult())
-        End Using
-    End Function
-
-    Private Shared Function Name(page As String, id As String) As String
-        Return Regex.Match(page, "name=""((?:[^""]*\$)?" & id & ")""").Groups(1).Value
+        Return Text(PostForm(browser, path, fields, If(file Is Nothing, Nothing, {(ControlName(page, fileId), fileName, file)})))
     End Function
 
     <Fact>

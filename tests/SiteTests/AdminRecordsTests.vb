@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Http
-Imports System.Net.Http.Headers
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Xunit
@@ -8,10 +7,6 @@ Imports Xunit
 ' Admin records (issue 8): contacts, orders, accounts, downloads, music, links, members, real-estate requests.
 Public Class AdminRecordsTests
     Const Done As String = "Cập nhật thông tin hoàn tất.", Adm As String = "Admin.aspx?L="
-
-    Private Shared Function Unique() As String
-        Return Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
 
     ' What a browser sends back from page's form: its hidden and text fields.
     Private Shared Function Fields(page As String) As Dictionary(Of String, String)
@@ -25,7 +20,7 @@ Public Class AdminRecordsTests
 
     ' The UniqueName of the control with ID id (the first one after the text after).
     Private Shared Function Control(page As String, id As String, Optional after As String = "") As String
-        Return Regex.Match(page.Substring(page.IndexOf(after)), "name=""([^""]*\$" & id & ")""").Groups(1).Value
+        Return ControlName(page.Substring(page.IndexOf(after)), id)
     End Function
 
     ' Posts page's form back to path with values (name, value, ...) and, given fileName, a file in File.
@@ -34,15 +29,8 @@ Public Class AdminRecordsTests
         For i = 0 To values.Length - 1 Step 2
             data(values(i)) = values(i + 1)
         Next
-        If fileName IsNot Nothing Then data(Control(page, "File")) = "nội dung"
-        Dim form As New MultipartFormDataContent()
-        For Each kv In data
-            Dim part As New ByteArrayContent(Encoding.UTF8.GetBytes(kv.Value))
-            part.Headers.ContentDisposition = New ContentDispositionHeaderValue("form-data") With {.Name = """" & kv.Key & """"}
-            If kv.Key.EndsWith("$File") Then part.Headers.ContentDisposition.FileName = """" & fileName & """"
-            form.Add(part)
-        Next
-        Return WebUtility.HtmlDecode(Text(browser.PostAsync(path, form).GetAwaiter().GetResult()))
+        Dim files = If(fileName Is Nothing, {}, {(Control(page, "File"), fileName, Encoding.UTF8.GetBytes("nội dung"))})
+        Return WebUtility.HtmlDecode(Text(PostForm(browser, path, data, files)))
     End Function
 
     ' The page at path as it reads (Mono writes ê and the like as character references).
@@ -62,10 +50,10 @@ Public Class AdminRecordsTests
 
     <Fact>
     Public Sub ContactMessagesArePagedAndDeleted()
-        Dim name = "Khách " & Unique()
+        Dim name = Unique("Khách ")
         Dim id = Insert("insert into TblContact (Id_Store, Name, Address, Tel, Message, Mail) values (2, @p0, N'Hà Nội', '0901', N'Xin báo giá', 'k@x.vn')", "TblContact", name)
         For i = 1 To 15
-            Insert("insert into TblContact (Id_Store, Name, Message) values (1, @p0, 'x')", "TblContact", "w8later" & Unique())
+            Insert("insert into TblContact (Id_Store, Name, Message) values (1, @p0, 'x')", "TblContact", Unique("w8later"))
         Next
         Dim admin = AdminBrowser()
         Dim page = Fetch(admin, Adm & "LH")
@@ -81,7 +69,7 @@ Public Class AdminRecordsTests
 
     <Fact>
     Public Sub AnOrderIsListedShownWithItsLinesAndDeletedWithThem()
-        Dim buyer = "Mua " & Unique()
+        Dim buyer = Unique("Mua ")
         Dim id = Insert("insert into tblcontactshoppingcard (id_store, name, address, tel, cellphone, mail, message) values (1, @p0, N'Số 1 Lê Lợi', '0902', '0912', 'mua@x.vn', N'Giao sáng')", "tblcontactshoppingcard", buyer)
         Insert("insert into tblshoppingcard (id_contact, name, count, totalmoney) values (@p0, N'Gạch 60x60', 3, '450000')", "tblshoppingcard", id)
         For i = 1 To 15 ' 16 lines: two pages of 15
@@ -109,13 +97,13 @@ Public Class AdminRecordsTests
     <Fact>
     Public Sub TheFirstAccountAddsEditsAndDeletesAccountsButNotItself()
         Dim admin = AdminBrowser(1)
-        Dim added = "tk" & Unique()
+        Dim added = Unique("tk")
         Dim page = Save(admin, Adm & "DMK", "btnSave", {"Name", added, "Pass", "matkhau5"})
         Assert.Equal(1, Scalar("select count(*) from tblLogin where name = @p0 and password = 'matkhau5'", added))
         Scalar("delete from tblLogin where name = @p0", added)
 
         ' The list shows the first 15 accounts only (tests make many): this one goes first.
-        Dim name = "tk" & Unique()
+        Dim name = Unique("tk")
         Dim id = -100000 - New Random().Next(100000)
         Scalar("set identity_insert tblLogin on; insert into tblLogin (id, name, password) values (@p0, @p1, 'matkhau6'); set identity_insert tblLogin off", id, name)
         page = Fetch(admin, Adm & "DMK")
@@ -138,7 +126,7 @@ Public Class AdminRecordsTests
         Dim own = AdminBrowser()
         Dim page = Fetch(own, Adm & "DMK")
         Assert.DoesNotContain("$btnSave", page)
-        Dim name = "tk" & Unique()
+        Dim name = Unique("tk")
         Assert.Contains("Tên đăng nhập phải 5 ký tự trở lên .", Save(own, Adm & "DMK", "Button1", {"Name", "abcd", "Pass", "matkhau8"}))
         Assert.Contains("Mật khẩu phải 5 ký tự trở lên .", Save(own, Adm & "DMK", "Button1", {"Name", name, "Pass", "abcd"}))
         Assert.Equal(0, Scalar("select count(*) from tblLogin where name = @p0", name))
@@ -149,8 +137,8 @@ Public Class AdminRecordsTests
     <Fact>
     Public Sub ADownloadIsUploadedEditedShownOnTheStorefrontAndDeleted()
         Dim admin = AdminBrowser()
-        Dim title = "Bảng giá " & Unique()
-        Dim file = "bg" & Unique() & ".txt"
+        Dim title = Unique("Bảng giá ")
+        Dim file = Unique("bg") & ".txt"
         Assert.Contains(Done, Save(admin, Adm & "DOWNLOAD1", "btnSave", {"Title", title}, file))
         Dim id = CInt(Scalar("select id from tblDownload where title = @p0 and [file] = @p1 and id_store = 1", title, file))
         Assert.Equal("nội dung", Fetch(NewBrowser(), "upload/" & file))
@@ -174,7 +162,7 @@ Public Class AdminRecordsTests
         Assert.Contains("Chưa nhập tên.", Save(admin, Adm & "MUSIC1", "btnSave", {"Title", ""}))
         Assert.Contains("Chưa nhập địa chỉ web.", Save(admin, Adm & "LK1", "btnSave", {"Title", "w8 link", "Url", ""}))
         Assert.Equal(0, Scalar("select count(*) from tblLink where name = 'w8 link'"))
-        Dim other = Insert("insert into tblDownload (id_store, title, [file]) values (2, @p0, 'a.txt')", "tblDownload", "w8" & Unique())
+        Dim other = Insert("insert into tblDownload (id_store, title, [file]) values (2, @p0, 'a.txt')", "tblDownload", Unique("w8"))
         Assert.Contains("alert('Cập nhật thông tin không hoàn tất.')", Save(admin, Adm & "DOWNLOAD1&Id=" & other, "btnSave", {"Title", "w8 changed"}))
         Assert.Equal(0, Scalar("select count(*) from tblDownload where title = 'w8 changed'"))
     End Sub
@@ -182,8 +170,8 @@ Public Class AdminRecordsTests
     <Fact>
     Public Sub ASongIsUploadedIntoThePlaylistAndDeleted()
         Dim admin = AdminBrowser()
-        Dim title = "Bài hát " & Unique()
-        Dim file = "bh" & Unique() & ".mp3"
+        Dim title = Unique("Bài hát ")
+        Dim file = Unique("bh") & ".mp3"
         Assert.Contains(Done, Save(admin, Adm & "MUSIC1", "btnSave", {"Title", title}, file))
         Dim id = CInt(Scalar("select id from tblMUSIC where title = @p0 and [file] = @p1", title, file))
         Assert.Contains("<creator>" & title & "</creator>" & vbCr & "<location>http://music.example/store/music/" & file, Fetch(NewBrowser(), "player.xml"))
@@ -195,7 +183,7 @@ Public Class AdminRecordsTests
     <Fact>
     Public Sub AWebLinkIsAddedListedShownOnTheStorefrontAndDeleted()
         Dim admin = AdminBrowser()
-        Dim name = "Liên kết " & Unique()
+        Dim name = Unique("Liên kết ")
         Assert.Contains(Done, Save(admin, Adm & "LK1", "btnSave", {"Title", name, "Url", "http://lk.vn/" & name, "ddlTypeLink", "1"}))
         Dim id = CInt(Scalar("select id from tblLink where name = @p0 and id_store = 1 and Status = 1 and typelink = 1", name))
         Assert.Contains(name, Fetch(admin, Adm & "LK"))
@@ -207,7 +195,7 @@ Public Class AdminRecordsTests
     <Fact>
     Public Sub AMemberAndTheirPictureAreAddedShownOnTheStorefrontAndDeleted()
         Dim admin = AdminBrowser()
-        Dim name = "tv" & Unique()
+        Dim name = Unique("tv")
         Assert.Contains(Done, Save(admin, Adm & "TV1", "btnSave", {"Title", name, "Pass", "mk" & name}))
         Dim member = CInt(Scalar("select id from tblOthers where title = @p0 and content = @p1 and status = 6 and id_store = 1", name, "mk" & name))
         Assert.Contains("<a >" & name & "</a>", Fetch(admin, Adm & "TV"))
@@ -229,7 +217,7 @@ Public Class AdminRecordsTests
 
     <Fact>
     Public Sub RealEstateRequestsAreListedByKindAndDeleted()
-        Dim name = "Thuê " & Unique()
+        Dim name = Unique("Thuê ")
         Dim id = Insert("insert into tblBDS (txt1, txt2, txt3, txt4, txt5, txt6, txt7, txt8, txt9, status) values (@p0, N'Q1', '0903', 'thue@x.vn', N'Căn hộ', N'Quận 1', '70m2', N'10 triệu', N'Gấp', 3)", "tblBDS", name)
         Dim admin = AdminBrowser()
         Assert.DoesNotContain(name, Fetch(admin, Adm & "KHLH&KH=1"))

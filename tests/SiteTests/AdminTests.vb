@@ -1,7 +1,6 @@
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text
-Imports System.Text.RegularExpressions
 Imports Xunit
 
 ' The admin: log in (Login.aspx), the gate on Admin.aspx, switching store, logging out, the home page's uploads.
@@ -25,7 +24,7 @@ Public Class AdminTests
     <Fact>
     Public Sub AdminShowsItsFrameAndHomePageOnlyToALoggedInSession()
         Assert.Contains(Expired, Text(GetPage(NewBrowser(), "Admin.aspx")))
-        Dim category = "a5cat" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim category = Unique("a5cat")
         Dim id = Insert("insert into tblglobal (id_parents, id_store, catetitle) values (0, 1, @p0)", "tblglobal", category)
         Dim page = Text(GetPage(AdminBrowser(), "Admin.aspx"))
         Assert.DoesNotContain(Expired, page)
@@ -42,7 +41,7 @@ Public Class AdminTests
         Dim browser = NewBrowser(cookies)
         GetPage(browser, "JpegImage.aspx")
         Dim session = cookies.GetCookies(New Uri(BaseUrl))("ASP.NET_SessionId").Value
-        Dim id = Insert("insert into tblLogin (name, password, session, language) values (@p0, 'x', @p1, 1)", "tblLogin", "a5" & Guid.NewGuid().ToString("N").Substring(0, 8), session)
+        Dim id = Insert("insert into tblLogin (name, password, session, language) values (@p0, 'x', @p1, 1)", "tblLogin", Unique("a5"), session)
         Assert.Contains("<b style='color:#FFFF00'>English</b>", Text(GetPage(browser, "Admin.aspx?lng=2")))
         Assert.Equal(2, Scalar("select language from tblLogin where id = @p0", id))
         Dim response = GetPage(browser, "Admin.aspx?L=THOAT")
@@ -77,13 +76,8 @@ Public Class AdminTests
     ' Posts the page's form as a browser does: its hidden fields, one file and the button that sends it.
     Private Function Upload(browser As HttpClient, path As String, file As String, button As String, fileName As String) As String
         Dim page = Text(GetPage(browser, path))
-        Dim form As New MultipartFormDataContent()
-        For Each field As Match In Regex.Matches(page, "<input type=""hidden"" name=""([^""]*)"" id=""[^""]*"" value=""([^""]*)""")
-            form.Add(New StringContent(field.Groups(2).Value), field.Groups(1).Value)
-        Next
-        Dim prefix = Regex.Match(page, "name=""([^""]*\$)" & file & """").Groups(1).Value
-        form.Add(New ByteArrayContent(Encoding.ASCII.GetBytes("GIF89a")), prefix & file, fileName)
-        form.Add(New StringContent("Cập nhật"), prefix & button)
-        Return Text(browser.PostAsync("Admin.aspx", form).GetAwaiter().GetResult())
+        Dim fields = HiddenFields(page), control = ControlName(page, file)
+        fields(control.Remove(control.Length - file.Length) & button) = "Cập nhật"
+        Return Text(PostForm(browser, "Admin.aspx", fields, {(control, fileName, Encoding.ASCII.GetBytes("GIF89a"))}))
     End Function
 End Class

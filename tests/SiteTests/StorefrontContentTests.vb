@@ -1,19 +1,14 @@
 Imports System.Net
 Imports System.Net.Http
-Imports System.Text.RegularExpressions
 Imports Xunit
 
 ' The storefront's content pages (Index.aspx?L=GT, DV, KM, DL, HDKT, GPKT, TT, ChiTietTT, LH, KHLH,
 ' khachhang, Banggia, RC) on rows put into the database first.
 Public Class StorefrontContentTests
-    Private Shared Function Mark(prefix As String) As String
-        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     ' The page's ASP.NET hidden fields plus the given fields, to post back the way the page's form does.
     Private Shared Function Postback(page As String, fields As Dictionary(Of String, String)) As Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(page, "name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
-            fields.TryAdd(m.Groups(1).Value, WebUtility.HtmlDecode(m.Groups(2).Value))
+        For Each hidden In HiddenFields(page)
+            fields.TryAdd(hidden.Key, hidden.Value)
         Next
         Return fields
     End Function
@@ -23,21 +18,21 @@ Public Class StorefrontContentTests
     <InlineData("KM", 2)>
     <InlineData("HDKT", 3)>
     Public Sub SingleContentPageShowsTheStoresFirstRowOfItsStatus(route As String, status As Integer)
-        Insert("insert into tblOthers (id_store, title, content, status) values (1, '', @p0, @p1)", "tblOthers", "<b>" & Mark(route) & "</b>", status)
+        Insert("insert into tblOthers (id_store, title, content, status) values (1, '', @p0, @p1)", "tblOthers", "<b>" & Unique(route) & "</b>", status)
         Dim first = Scalar("select content from tblothers where id_store=1 and status=@p0", status)
         Assert.Contains(first.ToString(), Text(GetPage(NewBrowser(), "Index.aspx?L=" & route)))
     End Sub
 
     <Fact>
     Public Sub IntroductionShowsTheStoresText()
-        Dim intro = Mark("GT")
+        Dim intro = Unique("GT")
         Scalar("update TblStores set introduce = @p0 where Id = 1", "<p>" & intro & "</p>")
         Assert.Contains("<p>" & intro & "</p>", Text(GetPage(NewBrowser(), "Index.aspx?L=GT")))
     End Sub
 
     <Fact>
     Public Sub AgentsListsEveryAgentWithItsFoldedText()
-        Dim agent = Mark("DL")
+        Dim agent = Unique("DL")
         Insert("insert into tblOthers (id_store, title, content, status) values (1, @p0, @p1, 5)", "tblOthers", agent & " & co", "<i>" & agent & "</i>")
         Dim page = Text(GetPage(NewBrowser(), "Index.aspx?L=DL"))
         Assert.Contains(">" & agent & " &amp; co</a>", page)
@@ -46,7 +41,7 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub TechnicalSolutionsLinkToTheirPage()
-        Dim picture = Mark("gp") & ".jpg", content = Mark("GPKT")
+        Dim picture = Unique("gp") & ".jpg", content = Unique("GPKT")
         Dim id = Insert("insert into tblOthers (id_store, title, content, status) values (1, @p0, @p1, 4)", "tblOthers", picture, "<b>" & content & "</b>")
         Dim list = Text(GetPage(NewBrowser(), "Index.aspx?L=GPKT"))
         Assert.Contains("<a href='control/CtrlGiaiphap.aspx?id=" & id & "' target=_blank><img src='1/sanpham/" & picture & "' ></a>", list)
@@ -56,10 +51,10 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub NewsListPagesByTen()
-        Dim oldest = Mark("oldnews"), newest = ""
+        Dim oldest = Unique("oldnews"), newest = ""
         Insert("insert into tblnew (id_store, Name, ShortDetail) values (1, @p0, '')", "tblnew", oldest)
         For i = 1 To 10
-            newest = Mark("news")
+            newest = Unique("news")
             Insert("insert into tblnew (id_store, Name, ShortDetail) values (1, @p0, '')", "tblnew", newest)
         Next
         Dim pages = Math.Ceiling(CInt(Scalar("select count(*) from tblnew where id_store = 1")) / 10)
@@ -73,7 +68,7 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub NewsArticleShowsItsTextAndRefusesAnIdThatIsNoNumber()
-        Dim name = Mark("article")
+        Dim name = Unique("article")
         Dim id = Insert("insert into tblnew (id_store, Name, Detail) values (1, @p0, @p1)", "tblnew", name, "<p>" & name & " detail</p>")
         Dim page = Text(GetPage(NewBrowser(), "Index.aspx?L=ChiTietTT&DSTT=" & id))
         Assert.Contains("<p>" & name & " detail</p>", page)
@@ -92,14 +87,14 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub ContactFormSavesTheMessage()
-        Dim name = Mark("lh")
+        Dim name = Unique("lh")
         Assert.Contains("alert('Bạn đã gởi thông tin hoàn tất.')", SendContact(name, "Xin báo giá", "0.123412345", "12345"))
         Assert.Equal("Xin báo giá", CStr(Scalar("select Message from TblContact where Name = @p0 and Id_Store = 1 and Cellphone = 'N/A'", name)))
     End Sub
 
     <Fact>
     Public Sub ContactFormRefusesAWrongCodeAndALongMessage()
-        Dim name = Mark("lh")
+        Dim name = Unique("lh")
         Assert.Contains("alert('Mã kiểm tra không hợp lệ.')", SendContact(name, "Xin báo giá", "0.123412345", "54321"))
         Assert.Contains("alert('Số ký tự gởi vượt giới hạn cho phép (<=1500 ký tự).')", SendContact(name, New String("x"c, 1501), "0.123412345", "12345"))
         Assert.Equal(0, CInt(Scalar("select count(*) from TblContact where Name = @p0", name)))
@@ -107,7 +102,7 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub RealEstateRequestRefusesAMissingOrWrongCode()
-        Dim name = Mark("bds")
+        Dim name = Unique("bds")
         Dim send = Function(browser As HttpClient)
                        Dim form = Text(GetPage(browser, "Index.aspx?L=KHLH&KH=2"))
                        Return Text(PostForm(browser, "Index.aspx?L=KHLH&KH=2", Postback(form, New Dictionary(Of String, String) From {
@@ -124,7 +119,7 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub CustomerPicturesShowOnlyAfterItsPassword()
-        Dim name = Mark("kh"), picture = Mark("pic") & ".jpg"
+        Dim name = Unique("kh"), picture = Unique("pic") & ".jpg"
         Dim id = Insert("insert into tblOthers (id_store, title, content, status) values (1, @p0, 'matkhau9', 6)", "tblOthers", name)
         Insert("insert into tblOthers_images (id_others, images, title) values (@p0, @p1, '')", "tblOthers_images", id, picture)
         Dim browser = NewBrowser()
@@ -141,14 +136,14 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub DownloadsListTheStoresFiles()
-        Dim title = Mark("bg")
+        Dim title = Unique("bg")
         Insert("insert into tblDownload (id_store, title, [file]) values (1, @p0, @p1)", "tblDownload", title, title & ".pdf")
         Assert.Contains("<a href='upload/" & title & ".pdf'>" & title & "</a>", Text(GetPage(NewBrowser(), "Index.aspx?L=Banggia")))
     End Sub
 
     <Fact>
     Public Sub RecruitmentShowsTheStoresText()
-        Dim recruit = Mark("RC")
+        Dim recruit = Unique("RC")
         Scalar("update TblStores set ConRecuit = @p0 where Id = 1", recruit)
         Assert.Contains("<span><b>" & recruit & "</b></span>", Text(GetPage(NewBrowser(), "Index.aspx?L=RC")))
     End Sub

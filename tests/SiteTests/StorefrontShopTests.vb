@@ -7,10 +7,6 @@ Imports Xunit
 ' The storefront's shop (Index.aspx: home, store switch, frame, categories, products, search, cart, checkout)
 ' on rows put into the database first.
 Public Class StorefrontShopTests
-    Private Shared Function Mark(prefix As String) As String
-        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Private Shared Function Category(store As Integer, parent As Integer, title As String) As Integer
         Return Insert("insert into tblglobal (id_parents, id_store, catetitle) values (@p0, @p1, @p2)", "tblglobal", parent, store, title)
     End Function
@@ -24,13 +20,9 @@ Public Class StorefrontShopTests
     ' The page's ASP.NET hidden fields plus the given fields, each named by the end of its control's UniqueID
     ' (__EVENTTARGET's value too: the control that posts back).
     Private Shared Function Postback(page As String, fields As Dictionary(Of String, String)) As Dictionary(Of String, String)
-        Dim form As New Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(page, "name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
-            form(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
-        Next
+        Dim form = HiddenFields(page)
         For Each f In fields
-            Dim name = If(f.Key = "__EVENTTARGET", f.Key, Regex.Match(page, "name=""([^""]*\$" & Regex.Escape(f.Key) & ")""").Groups(1).Value)
-            form(name) = If(f.Key = "__EVENTTARGET", Regex.Match(page, "name=""([^""]*\$" & f.Value & ")""").Groups(1).Value, f.Value)
+            If f.Key = "__EVENTTARGET" Then form(f.Key) = ControlName(page, f.Value) Else form(ControlName(page, f.Key)) = f.Value
         Next
         Return form
     End Function
@@ -44,8 +36,8 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub HomePageShowsNewProductsInItsFrame()
-        Dim top = Category(1, 0, Mark("top")), child = Category(1, top, Mark("child"))
-        Dim newName = Mark("new"), featured = Mark("hot"), banner = Mark("b"), link = Mark("link"), nick = Mark("nick")
+        Dim top = Category(1, 0, Unique("top")), child = Category(1, top, Unique("child"))
+        Dim newName = Unique("new"), featured = Unique("hot"), banner = Unique("b"), link = Unique("link"), nick = Unique("nick")
         Dim id = Product(child, newName, status:=1)
         Product(child, featured, status:=6)
         Insert("insert into tblLeftRight (id_store, LR, url, imagetext) values (1, 0, 'http://l.example', @p0)", "tblLeftRight", banner & "L.jpg")
@@ -70,9 +62,9 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub StoreSwitchLastsForTheSessionAndIdsMustBeNumbers()
-        Dim english = Mark("en"), vietnamese = Mark("vi")
-        Product(Category(2, 0, Mark("cat")), english, status:=1)
-        Product(Category(1, 0, Mark("cat")), vietnamese, status:=1)
+        Dim english = Unique("en"), vietnamese = Unique("vi")
+        Product(Category(2, 0, Unique("cat")), english, status:=1)
+        Product(Category(1, 0, Unique("cat")), vietnamese, status:=1)
         Dim browser = NewBrowser()
         Assert.Contains(english, Text(GetPage(browser, "Index.aspx?lng=2")))
         Dim page = Text(GetPage(browser, "Index.aspx"))
@@ -86,9 +78,9 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub CategoryOverviewShowsSubcategoriesWithAPicture()
-        Dim top = Category(1, 0, Mark("top")), title = Mark("sub")
+        Dim top = Category(1, 0, Unique("top")), title = Unique("sub")
         Dim child = Category(1, top, title)
-        Product(child, Mark("p"), image:=title & ".jpg")
+        Product(child, Unique("p"), image:=title & ".jpg")
         Dim page = Text(GetPage(NewBrowser(), "Index.aspx?L=DM&DMSP=" & top))
         Assert.Contains("<a onMouseOver=""Tip('" & title & "')"" href='?L=DMSP&DMSP=" & child & "'>" & title & "</a>", page)
         Assert.Contains("<img alt='' src='1/sanpham/" & title & ".jpg' />", page)
@@ -96,10 +88,10 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub ProductListPagesByThirty()
-        Dim cat = Category(1, 0, Mark("list")), oldest = Mark("old")
+        Dim cat = Category(1, 0, Unique("list")), oldest = Unique("old")
         Product(cat, oldest)
         For i = 1 To 30
-            Product(cat, Mark("p"))
+            Product(cat, Unique("p"))
         Next
         Dim browser = NewBrowser()
         Dim page = Text(GetPage(browser, "Index.aspx?L=DMSP&DMSP=" & cat))
@@ -111,9 +103,9 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub PictureListZoomsThePictureOfItsStore()
-        Dim picture = Mark("pic") & ".jpg"
-        Dim cat = Category(1, 0, Mark("pics"))
-        Product(cat, Mark("p"), status:=-1, image:=picture)
+        Dim picture = Unique("pic") & ".jpg"
+        Dim cat = Category(1, 0, Unique("pics"))
+        Product(cat, Unique("p"), status:=-1, image:=picture)
         Dim browser = NewBrowser()
         Dim page = Text(GetPage(browser, "Index.aspx?L=DMSP&DMSP=" & cat))
         Assert.Contains("viewproduct('Product','ZoomPic.aspx?Pic=" & picture & "')", page)
@@ -122,7 +114,7 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub ProductDetailShowsItsPictureOrderLinkAndSimilarProducts()
-        Dim cat = Category(1, 0, Mark("cat")), name = Mark("detail"), similar = Mark("similar"), large = Mark("l") & ".jpg"
+        Dim cat = Category(1, 0, Unique("cat")), name = Unique("detail"), similar = Unique("similar"), large = Unique("l") & ".jpg"
         Dim id = Product(cat, name, 2500000)
         Product(cat, similar)
         Insert("insert into TblImage (Id_Product, ImageS, ImageL) values (@p0, 's.jpg', @p1)", "TblImage", id, large)
@@ -133,12 +125,12 @@ Public Class StorefrontShopTests
             Assert.Contains("<A target=_blank href='ZoomPic.aspx?pic=" & large & "'>Ảnh gốc</a> <a href='javascript:OpenStore()'>Mua hàng</a>", page)
             Assert.Contains(similar, page)
         Next
-        Assert.Contains("Đường dẫn trang web Chi Tiết không hợp lệ.", Text(GetPage(NewBrowser(), "Index.aspx?L=ChiTietSP&DMSP=" & Category(1, 0, Mark("empty")) & "&DSSP=1x")))
+        Assert.Contains("Đường dẫn trang web Chi Tiết không hợp lệ.", Text(GetPage(NewBrowser(), "Index.aspx?L=ChiTietSP&DMSP=" & Category(1, 0, Unique("empty")) & "&DSSP=1x")))
     End Sub
 
     <Fact>
     Public Sub OrderEnquiryRefusesAWrongCodeAndWritesNothing()
-        Dim id = Product(Category(1, 0, Mark("cat")), Mark("p"))
+        Dim id = Product(Category(1, 0, Unique("cat")), Unique("p"))
         Dim shop = Path.Combine(AppContext.BaseDirectory, "../../../../../site/store/1/shop.xml")
         Dim before = File.ReadAllText(shop)
         Dim browser = NewBrowser(), url = "Index.aspx?L=ChiTietSP&DMSP=1&DSSP=" & id
@@ -152,11 +144,11 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub SearchFindsTheStoresProductsTwentyFiveAPage()
-        Dim word = Mark("w"), cat = Category(1, 0, Mark("cat"))
+        Dim word = Unique("w"), cat = Category(1, 0, Unique("cat"))
         For i = 1 To 26
             Product(cat, word & " " & i)
         Next
-        Product(Category(2, 0, Mark("cat")), word & " other store")
+        Product(Category(2, 0, Unique("cat")), word & " other store")
         Dim browser = NewBrowser()
         Dim page = Text(GetPage(browser, "Index.aspx?L=Search&k=" & word))
         Assert.Contains("Trang <b>1</b>/2", page)
@@ -168,7 +160,7 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub CartAddsOneCurrencyChangesAQuantityAndRemovesARow()
-        Dim cat = Category(1, 0, Mark("cat")), first = Mark("a"), second = Mark("b"), dollars = Mark("usd")
+        Dim cat = Category(1, 0, Unique("cat")), first = Unique("a"), second = Unique("b"), dollars = Unique("usd")
         Dim a = Product(cat, first, 1000), b = Product(cat, second, 500), c = Product(cat, dollars, 20, "USD")
         Dim browser = Shopper()
         Assert.Contains(first, Text(GetPage(browser, "Index.aspx?L=Box&DMSP=" & cat & "&DSSP=" & a)))
@@ -193,7 +185,7 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub CheckoutAsksForACodeAndRefusesAWrongOne()
-        Dim cat = Category(1, 0, Mark("cat")), name = Mark("buyer"), item = Mark("item")
+        Dim cat = Category(1, 0, Unique("cat")), name = Unique("buyer"), item = Unique("item")
         Dim browser = Shopper()
         GetPage(browser, "Index.aspx?L=Box&DMSP=" & cat & "&DSSP=" & Product(cat, item))
         Dim page = Text(GetPage(browser, "Index.aspx?L=Buy"))
