@@ -31,7 +31,9 @@ start_db() {
 
 start_site() {
   export MONO_IOMAP=all
-  fastcgi-mono-server4 /applications=/:"$ROOT/site" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/fastcgi.log" 2>&1 &
+  # Mono takes its culture from LANG. For C.UTF-8 it looks up a culture "c" and catches the failure, and the next
+  # Response.End that a page calls inside Try/Catch on that thread is swallowed instead of ending the page.
+  LANG=en_US.UTF-8 fastcgi-mono-server4 /applications=/:"$ROOT/site" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/fastcgi.log" 2>&1 &
   echo $! > "$RUN/fastcgi.pid"
   mkdir -p "$RUN/nginx"
   cat > "$RUN/nginx.conf" <<CONF
@@ -55,16 +57,16 @@ http {
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_param PATH_INFO "";
     }
+    # Plain files come from nginx: Mono's own static-file handler catches an exception of its own on the way, and
+    # the next Response.End that a page calls inside Try/Catch on that thread is then swallowed (see LANG above).
+    location ~* \.(htm|html|js|css|xml|gif|jpe?g|png|bmp|ico|swf|flv|mp3|wma|txt|pdf|doc|xls|zip|rar)\$ {}
   }
 }
 CONF
   nginx -c "$RUN/nginx.conf" &
   echo $! > "$RUN/nginx.pid.bg"
-  # The first request also takes the application's first Response.End (Index's answer to a malformed lng):
-  # under Mono that first one does not stop a page that calls it inside Try/Catch (the answer is a 500); later
-  # ones do. curl -f waits for a 200.
   for _ in $(seq 1 120); do
-    if curl -sf -o /dev/null "http://127.0.0.1:$SITE_PORT/Index.aspx?lng=x"; then return 0; fi
+    if curl -sf -o /dev/null "http://127.0.0.1:$SITE_PORT/Index.aspx"; then return 0; fi
     sleep 1
   done
   echo "the site did not answer; see $RUN/fastcgi.log" >&2
