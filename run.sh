@@ -31,9 +31,9 @@ start_db() {
 
 start_site() {
   export MONO_IOMAP=all
-  # Mono takes its culture from LANG. For C.UTF-8 it looks up a culture "c" and catches the failure, and the next
+  # Mono takes its culture from LC_ALL or LANG. For C.UTF-8 it looks up a culture "c" and catches the failure, and the next
   # Response.End that a page calls inside Try/Catch on that thread is swallowed instead of ending the page.
-  LANG=en_US.UTF-8 fastcgi-mono-server4 /applications=/:"$ROOT/site" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/fastcgi.log" 2>&1 &
+  LC_ALL=en_US.UTF-8 fastcgi-mono-server4 /applications=/:"$ROOT/site" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/fastcgi.log" 2>&1 &
   echo $! > "$RUN/fastcgi.pid"
   mkdir -p "$RUN/nginx"
   cat > "$RUN/nginx.conf" <<CONF
@@ -58,7 +58,7 @@ http {
       fastcgi_param PATH_INFO "";
     }
     # Plain files come from nginx: Mono's own static-file handler catches an exception of its own on the way, and
-    # the next Response.End that a page calls inside Try/Catch on that thread is then swallowed (see LANG above).
+    # the next Response.End that a page calls inside Try/Catch on that thread is then swallowed (see LC_ALL above).
     location ~* \.(htm|html|js|css|xml|gif|jpe?g|png|bmp|ico|swf|flv|mp3|wma|txt|pdf|doc|xls|zip|rar)\$ {}
   }
 }
