@@ -123,8 +123,8 @@ public class FnKH3
 
 	public static string GetPathHost()
 	{
-		string _Url = HttpContext.Current.Request.Headers.Get("Referer");
-		_Url = _Url.Substring(0, _Url.LastIndexOf("?"));
+		string _Url = HttpContext.Current.Request.Headers.Get("Referer") ?? HttpContext.Current.Request.Url.AbsoluteUri;
+		if (_Url.LastIndexOf("?") >= 0) _Url = _Url.Substring(0, _Url.LastIndexOf("?"));
 		return _Url;
 	}
 	#endregion GetNameHost

@@ -110,7 +110,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
     End Sub
     Sub CreateData(ByVal objGrid As GridView, ByVal sTen As String, ByVal iSolg As Integer, ByVal dDonGia As Double, ByVal sDVT As String, ByVal sUnitPrice As String, ByVal sUrl As String)
         'Đặt tiêu đề cho GridView
-        If Session("table") Is Nothing Then
+        If Session("table") Is Nothing OrElse CType(Session("table"), DataTable).Rows.Count = 0 Then
             SetHeader(objGrid, CreateDataSource(sTen, iSolg, dDonGia, sDVT, sUnitPrice, sUrl))
         Else
             'thêm mới 1 dòng
@@ -125,6 +125,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
             objGrid.DataSource = obj
         End If
         objGrid.DataBind()
+        If objGrid.HeaderRow Is Nothing Then Exit Sub
         If Id_Stores = 2 Then
             objGrid.HeaderRow.Cells(0).Text = "Num"
             objGrid.HeaderRow.Cells(1).Text = "Name"

@@ -69,6 +69,7 @@ Partial Public Class Control_ctrlRightKH
         ' A missing session value converts to 0.
         Id_Stores = Session("index")
         id_StoreTemp = Id_Stores
+        GetDataXML(Id_Stores)
         If (Not IsPostBack) Then
             If (sYahoo <> "") Then
                 ' This decodes markup stored entity-encoded in layout.xml. "&amp;" is replaced

@@ -59,7 +59,7 @@ Partial Class Control_ctrlHeaderKH
             searchbox.InnerHtml = searchbox.InnerHtml.Replace("Nhập từ khóa để tìm", "Enter keyword...")
         ElseIf Id_Stores = 3 Then 'tieng trung
             divNgay.InnerHtml = "日期: " & Date.Now.Day & " / " & Date.Now.Month & " / " & Date.Now.Year
-            nav.InnerHtml = nav.InnerHtml.Replace("?", "?lng=2&")
+            CType(plhVN.Controls(0), LiteralControl).Text = CType(plhVN.Controls(0), LiteralControl).Text.Replace("?", "?lng=2&")
             Java.InnerHtml = Java.InnerHtml.Replace("Index.aspx?L=Search", "Index.aspx?lng=2&L=Search")
             Java.InnerHtml = Java.InnerHtml.Replace("Bạn chưa nhập từ khóa cần tìm!", "輸入關鍵字，請!")
             searchbox.InnerHtml = searchbox.InnerHtml.Replace("Nhập từ khóa để tìm", "輸入關鍵字")

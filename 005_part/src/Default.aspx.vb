@@ -278,7 +278,6 @@ Partial Class Index
             If ds.Tables("Table").Rows.Count > 0 Then
                 Dim sFooter As String = ds.Tables("Table").Rows(0)("footer")
                 If UCase(sFooter) <> "N/A" Then
-                    sFooter = sFooter.ToLower
                     Dim sf() As String = Split(sFooter, "_")
                     ' UBound 2 means exactly three parts. If "_" does not give three, "@" is
                     ' tried.

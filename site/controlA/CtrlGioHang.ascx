@@ -8,7 +8,7 @@
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" OnDeleteCommand="Delete_Command" Width="754">
     <HeaderTemplate>Khách hàng / Email / Ngày đặt</HeaderTemplate>
     <ItemTemplate>
-      <a href='Admin.aspx?L=KH&amp;idKH=<%# Eval("id") %>'><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("name") %>' /></a> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("mail") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("datecard") %>' />
+      <a href='Admin.aspx?L=KH&amp;idKH=<%# Eval("id") %>'><%# Eval("name") %></a> - <%# Eval("mail") %> - <%# Eval("datecard") %>
       <asp:Button ID="btnDelete" runat="server" CommandName="delete" Text="Xóa" OnClientClick="return confirm('Bạn có chắc chắn muốn xóa?');" />
     </ItemTemplate>
   </asp:DataList>

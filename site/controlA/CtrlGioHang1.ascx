@@ -16,6 +16,6 @@
   Trang: <asp:DropDownList ID="select2" runat="server" AutoPostBack="true" />
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" Width="754">
     <HeaderTemplate>Sản phẩm / Số lượng / Thành tiền</HeaderTemplate>
-    <ItemTemplate><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("name") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("count") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("totalmoney") %>' /></ItemTemplate>
+    <ItemTemplate><%# Eval("name") %> - <%# Eval("count") %> - <%# Eval("totalmoney") %></ItemTemplate>
   </asp:DataList>
 </div>

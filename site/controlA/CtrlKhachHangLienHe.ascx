@@ -8,7 +8,7 @@
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" OnDeleteCommand="Delete_Command" Width="754">
     <HeaderTemplate>Họ tên / Địa chỉ / Điện thoại / Email / Ngày gửi</HeaderTemplate>
     <ItemTemplate>
-      <b><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("txt1") %>' /></b> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("txt2") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("txt3") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("txt4") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("datecreate") %>' /><br />
+      <b><%# Eval("txt1") %></b> - <%# Eval("txt2") %> - <%# Eval("txt3") %> - <%# Eval("txt4") %> - <%# Eval("datecreate") %><br />
       <%# Eval("txt56789") %><br />
       <asp:Button ID="btnDelete" runat="server" CommandName="delete" Text="Xóa" OnClientClick="return confirm('Bạn có chắc chắn muốn xóa?');" /><hr />
     </ItemTemplate>

@@ -8,8 +8,8 @@
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" OnDeleteCommand="Delete_Command" Width="754">
     <HeaderTemplate>Họ tên / Địa chỉ / Điện thoại / Di động / Fax / Email / Nội dung / Ngày gửi</HeaderTemplate>
     <ItemTemplate>
-      <b><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("name") %>' /></b> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("address") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("tel") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("cellphone") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("fax") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("mail") %>' /> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("datecreate") %>' />
-      <pre><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("message") %>' /></pre>
+      <b><%# Eval("name") %></b> - <%# Eval("address") %> - <%# Eval("tel") %> - <%# Eval("cellphone") %> - <%# Eval("fax") %> - <%# Eval("mail") %> - <%# Eval("datecreate") %>
+      <pre><%# Eval("message") %></pre>
       <asp:Button ID="btnDelete" runat="server" CommandName="delete" Text="Xóa" OnClientClick="return confirm('Bạn có chắc chắn muốn xóa?');" /><hr />
     </ItemTemplate>
   </asp:DataList>

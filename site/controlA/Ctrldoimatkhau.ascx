@@ -12,7 +12,7 @@
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" OnEditCommand="Edit_Command" OnCancelCommand="Cancel_Command" OnUpdateCommand="Update_Command" OnDeleteCommand="Delete_Command" Width="754">
     <HeaderTemplate>Tên đăng nhập / Mật khẩu</HeaderTemplate>
     <ItemTemplate>
-      <b><asp:Literal runat="server" Mode="Encode" Text='<%# Eval("name") %>' /></b> - <asp:Literal runat="server" Mode="Encode" Text='<%# Eval("password") %>' />
+      <b><%# Eval("name") %></b> - <%# Eval("password") %>
       <asp:Button ID="btnEdit" runat="server" CommandName="edit" Text="Sửa" />
       <asp:Button ID="btnDelete" runat="server" CommandName="delete" Text="Xóa" OnClientClick="return confirm('Bạn có chắc chắn muốn xóa?');" />
     </ItemTemplate>

@@ -71,6 +71,16 @@ Public Class AdminContentTests
     End Sub
 
     <Fact>
+    Public Sub ArticlePictureIsSavedForAnotherStore()
+        Dim browser = AdminBrowser()
+        GetPage(browser, "Admin.aspx?lng=2&L=CTTT")
+        Dim title = Unique("News ")
+        Assert.Contains("Thêm mới thông tin hoàn tất.", Post(browser, "controlA/ctrlCTTT.aspx?id=0", "txtFile", Gif, pairs:={"txtName", title, "btnEdit", "Lưu"}))
+        Dim image = CStr(Scalar("select Image from tblnew where Name = @p0", title))
+        Assert.Equal(Gif, GetPage(NewBrowser(), "2/TinTucSuKien/" & image).Content.ReadAsByteArrayAsync().Result)
+    End Sub
+
+    <Fact>
     Public Sub ArticleRefusesALargePictureAndANonNumericId()
         Dim browser = AdminBrowser()
         GetPage(browser, "Admin.aspx?L=CTTT")

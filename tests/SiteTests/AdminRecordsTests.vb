@@ -95,6 +95,17 @@ Public Class AdminRecordsTests
     End Sub
 
     <Fact>
+    Public Sub ListsShowTheLineBreaksAndLinksThatTheShopStores()
+        Dim name = Unique("Khách "), buyer = Unique("Mua ")
+        Insert("insert into TblContact (Id_Store, Name, Message) values (1, @p0, N'Dòng 1<br>Dòng 2')", "TblContact", name)
+        Dim id = Insert("insert into tblcontactshoppingcard (id_store, name) values (1, @p0)", "tblcontactshoppingcard", buyer)
+        Insert("insert into tblshoppingcard (id_contact, name, count, totalmoney) values (@p0, N'<a target=_blank href=''Index.aspx''>Keo </a>', 1, '1000')", "tblshoppingcard", id)
+        Dim admin = AdminBrowser()
+        Assert.Contains("<pre>Dòng 1<br>Dòng 2</pre>", Text(GetPage(admin, Adm & "LH")))
+        Assert.Contains("<a target=_blank href='Index.aspx'>Keo </a> - 1 - 1000", Text(GetPage(admin, Adm & "KH&idKH=" & id)))
+    End Sub
+
+    <Fact>
     Public Sub TheFirstAccountAddsEditsAndDeletesAccountsButNotItself()
         Dim admin = AdminBrowser(1)
         Dim added = Unique("tk")

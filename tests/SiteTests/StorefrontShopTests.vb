@@ -70,6 +70,7 @@ Public Class StorefrontShopTests
         Dim page = Text(GetPage(browser, "Index.aspx"))
         Assert.Contains(english, page)
         Assert.DoesNotContain(vietnamese, page)
+        Assert.Contains("日期: ", Text(GetPage(browser, "Index.aspx?lng=3")))
         Assert.Contains(vietnamese, Text(GetPage(browser, "Index.aspx?lng=1")))
         For Each key In {"lng", "N", "Page", "DMSP"}
             Assert.StartsWith("Đường dẫn không hợp lệ.", Text(GetPage(NewBrowser(), "Index.aspx?L=DMSP&" & key & "=1x")))
@@ -181,6 +182,24 @@ Public Class StorefrontShopTests
         Dim back = PostForm(browser, "Index.aspx?L=Box1", Postback(cart, New Dictionary(Of String, String) From {{"btn_Back", "Tiếp tục mua hàng"}}))
         Assert.Equal("/Index.aspx", back.Headers.Location.OriginalString)
         Assert.Contains("Đường dẫn trang web Chi Tiết không hợp lệ.", Text(GetPage(browser, "Index.aspx?L=Box&DSSP=1x")))
+    End Sub
+
+    <Fact>
+    Public Sub CartOpensFromTheHomePageAndTakesProductsAgainOnceEmptied()
+        Dim cat = Category(1, 0, Unique("cat")), first = Unique("a"), second = Unique("b")
+        Dim a = Product(cat, first), b = Product(cat, second)
+        Dim browser = NewBrowser()
+        Assert.Contains("<a href=""?L=Box1"">Xem giỏ hàng</a>", Text(GetPage(browser, "Index.aspx")))
+        browser.DefaultRequestHeaders.Referrer = New Uri(BaseUrl & "/Index.aspx")
+        Assert.Contains(first, Text(GetPage(browser, "Index.aspx?L=Box&DMSP=" & cat & "&DSSP=" & a)))
+        Dim cart = Text(GetPage(browser, "Index.aspx?L=Box1"))
+        Dim update = PostForm(browser, "Index.aspx?L=Box1", Postback(cart, New Dictionary(Of String, String) From {
+            {"ctl02$txtSolg", "1"}, {"ctl02$chkDelete", "on"}, {"btn_Update", "Cập nhật"}}))
+        Assert.Equal(HttpStatusCode.Found, update.StatusCode)
+        Assert.DoesNotContain(first, Text(GetPage(browser, "Index.aspx?L=Box1")))
+        cart = Text(GetPage(browser, "Index.aspx?L=Box&DMSP=" & cat & "&DSSP=" & b))
+        Assert.Contains(second, cart)
+        Assert.DoesNotContain("alert(", cart)
     End Sub
 
     <Fact>
