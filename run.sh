@@ -12,7 +12,8 @@ mkdir -p "$RUN"
 DB_PORT=14330
 
 build() {
-  dotnet build App/App.vbproj -c Release -nologo -v q
+  # App (the VB parts) and, on it, the ASP.* parts 006-008, each an assembly with its own string resource.
+  dotnet build 008_ASP/src/App.vbproj -c Release -nologo -v q
   dotnet build stubs/SqlServerStandIn -c Release -nologo -v q
 }
 

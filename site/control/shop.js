@@ -55,52 +55,19 @@ function Tip(text) {
   var t = window.event && window.event.currentTarget;
   if (t && !t.onmouseout) t.onmouseout = hideddrivetipMK;
 }
-// CK(form): the send buttons' check before the postback. Each form is told by a field only it has (real-estate
-// request txtDCBDS, checkout and contact txtCellphone, contact txtFax, else the product page's order form); the
-// fields it requires, in order, with its own messages; then the phone and mail formats where the form has them.
+// CK(form): the send buttons' check before the postback on the real-estate request (told by its field txtDCBDS) and
+// the product page's order form (the contact form and checkout write their own): the fields each requires, in order,
+// with its own messages; then the phone and mail formats where the form has them.
 function CK(form) {
   form = form || document.forms[0];
   var need = field(form, 'txtDCBDS') ? [['txtName', 'Bạn chưa nhập mục: Họ và Tên!'], ['txtTel', 'Bạn chưa nhập mục: Số Điện Thoại!'], ['txtK', 'Bạn chưa nhập mã kiểm tra!']]
-    : field(form, 'txtCellphone') ? [['txtName', 'Bạn chưa nhập Tên'], ['txtAddress', 'Bạn chưa nhập Địa Chỉ'], ['txtTel', 'Bạn chưa nhập Số Điện Thoại Bàn']]
-      .concat(field(form, 'txtFax') ? [['txtMessage', 'Bạn chưa nhập Nội Dung']] : [], [['txtK', 'Bạn chưa nhập mã kiểm tra']])
     : [['txtName', 'Bạn chưa nhập Tên'], ['txtAddress', 'Bạn chưa nhập Địa Chỉ'], ['txtTel', 'Bạn chưa nhập Số Điện Thoại'], ['txtK', 'Bạn chưa nhập mã kiểm tra']];
   for (var i = 0; i < need.length; i++) {
     var e = field(form, need[i][0]);
     if (e && e.value.replace(/\s/g, '') == '') { alert(need[i][1]); e.focus(); return false; }
   }
-  var phones = [field(form, 'txtTel'), field(form, 'txtCellphone')], mail = field(form, 'txtMail');
-  for (i = 0; i < 2; i++) {
-    if (phones[i] && phones[i].value != '' && !/^[0-9 .()+-]+$/.test(phones[i].value)) { alert('Số điện thoại không hợp lệ'); phones[i].focus(); return false; }
-  }
+  var phone = field(form, 'txtTel'), mail = field(form, 'txtMail');
+  if (phone && phone.value != '' && !/^[0-9 .()+-]+$/.test(phone.value)) { alert('Số điện thoại không hợp lệ'); phone.focus(); return false; }
   if (mail && mail.value != '' && !/^[^@\s]+@[^@\s]+\.[^@\s]+$/.test(mail.value)) { alert('Địa chỉ mail không hợp lệ'); mail.focus(); return false; }
   return true;
 }
-// LoadCode(): the "Tạo lại mã" buttons, and each such form once it is shown: a new check code and its picture.
-// The contact form (its own picture securCode) keeps the code in its hidden field "hide", whose last 5 characters
-// the server compares: drawn here. The other forms check the session's code, drawn by JpegImage.aspx in a picture
-// put after the button.
-function LoadCode() {
-  var img = document.getElementById('securCode'), hide = field(document, 'hide');
-  if (img && hide) {
-    hide.value = Math.random().toFixed(10);
-    var c = document.createElement('canvas'), g = c.getContext('2d');
-    c.width = 100; c.height = 30;
-    g.fillStyle = '#fff'; g.fillRect(0, 0, 100, 30);
-    g.font = 'bold 20px sans-serif'; g.fillStyle = '#00008b';
-    g.fillText(hide.value.slice(-5), 8, 22);
-    img.src = c.toDataURL();
-    return false;
-  }
-  img = document.getElementById('codeImage');
-  if (!img) {
-    var b = field(document, 'btnRefrest');
-    img = document.createElement('img');
-    img.id = 'codeImage';
-    b.parentNode.insertBefore(img, b.nextSibling);
-  }
-  img.src = 'JpegImage.aspx?' + new Date().getTime();
-  return false;
-}
-window.addEventListener('load', function () {
-  if (document.querySelector('[onclick*="LoadCode"]')) LoadCode();
-});

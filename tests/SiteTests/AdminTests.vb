@@ -1,6 +1,7 @@
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports Xunit
 
 ' The admin: log in (Login.aspx), the gate on Admin.aspx, switching store, logging out, the home page's uploads.
@@ -19,6 +20,18 @@ Public Class AdminTests
         Dim response = PostForm(browser, "Login.aspx", New Dictionary(Of String, String) From {{"tbuser", "admin"}, {"tbpass", "admin123"}, {"txtCode", "wrong"}})
         Assert.Equal(HttpStatusCode.OK, response.StatusCode)
         Assert.Contains("alert('Mã kiểm tra không hợp lệ.", Text(response))
+    End Sub
+
+    ' Each admin page the code does not hide is one link away, once (the menus' text is the header's and the left
+    ' column's own string resource, not the page's); the storefront has none of them.
+    <Fact>
+    Public Sub MenusLinkEveryAdminPageOnce()
+        Dim page = Text(GetPage(AdminBrowser(), "Admin.aspx"))
+        Assert.Single(Regex.Matches(page, "<a href=""Admin.aspx"">Trang Chủ</a>"))
+        For Each route In {"GT", "KM", "DV", "HDKT", "TT", "LH", "DL", "shop", "DOWNLOAD", "MUSIC", "LINK", "LK", "hinhanh", "DM", "HTTT", "GPKT", "QC", "Company", "DMK", "THOAT"}
+            Assert.Single(Regex.Matches(page, "<a href=""\?L=" & route & """>"))
+        Next
+        Assert.DoesNotContain("href=""?L=shop""", Text(GetPage(NewBrowser(), "Index.aspx")))
     End Sub
 
     <Fact>

@@ -86,6 +86,15 @@ Public Class StorefrontContentTests
     End Function
 
     <Fact>
+    Public Sub ContactAndRealEstateFormsCloseTheirScriptsBeforeTheSendButton()
+        Dim contact = Text(GetPage(NewBrowser(), "Index.aspx?L=LH"))
+        Assert.Matches("function LoadCode\(\)[^<]*</script>\s*<input [^>]*id=""ctl04_btnSend""", contact)
+        Assert.Matches("var e1 = document.getElementById\('ctl04_txtMail'\);\s*</script>\s*<div id=""ctl04_divScript"">\s*<script type=""text/javascript"">\s*function CK\(f\)[^<]*</script>", contact)
+        Dim request = Text(GetPage(NewBrowser(), "Index.aspx?L=KHLH&KH=1"))
+        Assert.Matches("var h=document.getElementById\('ctl04_hide'\);[^<]*</script>\s*<input [^>]*id=""ctl04_btnSend""", request)
+    End Sub
+
+    <Fact>
     Public Sub ContactFormSavesTheMessage()
         Dim name = Unique("lh")
         Assert.Contains("alert('Bạn đã gởi thông tin hoàn tất.')", SendContact(name, "Xin báo giá", "0.123412345", "12345"))

@@ -209,6 +209,7 @@ Public Class StorefrontShopTests
         GetPage(browser, "Index.aspx?L=Box&DMSP=" & cat & "&DSSP=" & Product(cat, item))
         Dim page = Text(GetPage(browser, "Index.aspx?L=Buy"))
         Assert.Contains(item, page)
+        Assert.Matches("var e1 = document.getElementById\('ctl04_txtMail'\);[^<]*</script>", page)
         Dim order = New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnSend"}, {"txtName", name}, {"txtAddress", "Hà Nội"}, {"txtTel", "0901"}, {"txtK", "wrong"}}
         Assert.Contains("alert('Hãy tạo lại mã kiểm tra.')", Text(PostForm(browser, "Index.aspx?L=Buy", Postback(page, order))))
         GetPage(browser, "JpegImage.aspx")
