@@ -753,7 +753,7 @@ public class FnKH3
 			int index = 0;
 			fileName = objFile.Value;
 			index = fileName.LastIndexOf("\\") + 1;
-			fileName = fileName.Substring(index, fileName.Length - index - 4);
+			fileName = fileName.Substring(index).Split('.')[0];
 		}
 		string sResults;
 		try

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text
@@ -84,6 +85,17 @@ Public Class AdminTests
         Dim browser = AdminBrowser()
         Assert.Contains("Tập tin không hợp lệ!", Upload(browser, "Admin.aspx", "File4", "btnIntro", "gioithieu.txt"))
         Assert.Contains("Tập tin phải có tên bando.jpg!", Upload(browser, "Admin.aspx", "File5", "btnMap", "map.jpg"))
+    End Sub
+
+    <Fact>
+    Public Sub AnIntroPageIsSavedUnderItsOwnName()
+        Dim saved = Path.Combine(AppContext.BaseDirectory, "../../../../../site/a5intro.html")
+        Try
+            Assert.Contains("Upload tập tin hoàn tất!", Upload(AdminBrowser(), "Admin.aspx", "File4", "btnIntro", "a5intro.html"))
+            Assert.Equal("GIF89a", Text(GetPage(NewBrowser(), "a5intro.html")))
+        Finally
+            File.Delete(saved)
+        End Try
     End Sub
 
     ' Posts the page's form as a browser does: its hidden fields, one file and the button that sends it.
