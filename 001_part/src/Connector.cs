@@ -55,7 +55,7 @@ public class Connector
                 for (int i = 0; i < param.Count; i++)
                 {
                     ArrayList data = (ArrayList)param[i];
-                    cmd.Parameters.AddWithValue(data[0].ToString(), data[1].ToString()).Value = data[2].ToString();
+                    cmd.Parameters.Add(data[0].ToString(), (SqlDbType)data[1]).Value = data[2] ?? DBNull.Value;
                 }
             }
             SqlDataAdapter adapter = new SqlDataAdapter(cmd);
@@ -90,7 +90,7 @@ public class Connector
                 for (int i = 0; i < param.Count; i++)
                 {
                     ArrayList data = (ArrayList)param[i];
-                    cmd.Parameters.AddWithValue(data[0].ToString(), data[1].ToString()).Value = data[2].ToString();
+                    cmd.Parameters.Add(data[0].ToString(), (SqlDbType)data[1]).Value = data[2] ?? DBNull.Value;
                 }
             }
             SqlDataAdapter adapter = new SqlDataAdapter(cmd);
@@ -124,7 +124,7 @@ public class Connector
                 for (int i = 0; i < param.Count; i++)
                 {
                     ArrayList data = (ArrayList)param[i];
-                    cmd.Parameters.AddWithValue(data[0].ToString(), data[1].ToString()).Value = data[2].ToString();
+                    cmd.Parameters.Add(data[0].ToString(), (SqlDbType)data[1]).Value = data[2] ?? DBNull.Value;
                 }
             }
             int result = cmd.ExecuteNonQuery();
@@ -162,7 +162,7 @@ public class Connector
                 for (int i = 0; i < param.Count; i++)
                 {
                     ArrayList data = (ArrayList)param[i];
-                    cmd.Parameters.AddWithValue(data[0].ToString(), data[1].ToString()).Value = data[2].ToString();
+                    cmd.Parameters.Add(data[0].ToString(), (SqlDbType)data[1]).Value = data[2] ?? DBNull.Value;
                 }
             }
             Object ob = cmd.ExecuteScalar();
