@@ -472,10 +472,10 @@ public class cls1KH3
 	    if (strText.LastIndexOf("\"") + 1 != strText.Length)
 	    {
 	        iPos = strText.LastIndexOf(Temp[i - 1]);
-	        if (strText.Length - (iPos - Temp[i - 1].Length) > 0)
+	        if (strText.Length - (iPos + Temp[i - 1].Length) > 0)
 	        {
 	            sWhere = " OR " + sTitle + " = ";
-	            sWhere = sWhere + strText.Substring(strText.Length - (iPos - (Temp[i - 1].Length - 1))) + " ";
+	            sWhere = sWhere + strText.Substring(iPos + Temp[i - 1].Length) + " ";
 	        }
 	    }
         return sWhere;
