@@ -14,31 +14,31 @@ public class clsConnectKH
         {
             s = s + "<li> <font style=";
             s += "'font-size:13.5px'>";
-            s = s + "<strong>" + DS.Tables[0].Rows[0]["VietName"].ToString() + " </strong></font></li>";
+            s = s + "<strong>" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["VietName"].ToString()) + " </strong></font></li>";
         }
 
         if (DS.Tables[0].Rows[0]["Address"].ToString().Length > 0
             && !DS.Tables[0].Rows[0]["Address"].ToString().Equals("N/A"))
         {
-            s = s + "<li>Địa chỉ : <strong>" + DS.Tables[0].Rows[0]["Address"].ToString() + "</strong> </li>";
+            s = s + "<li>Địa chỉ : <strong>" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["Address"].ToString()) + "</strong> </li>";
         }
 
         if (DS.Tables[0].Rows[0]["Tel"].ToString().Length > 0
             && !DS.Tables[0].Rows[0]["Tel"].ToString().Equals("N/A"))
         {
-            s = s + "<li>Điện thoại : <strong>" + DS.Tables[0].Rows[0]["Tel"].ToString() + " </strong> </li>";
+            s = s + "<li>Điện thoại : <strong>" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["Tel"].ToString()) + " </strong> </li>";
         }
 
         if (DS.Tables[0].Rows[0]["fax"].ToString().Length > 0
             && !DS.Tables[0].Rows[0]["fax"].ToString().Equals("N/A"))
         {
-            s = s + "<li>Fax : <strong>" + DS.Tables[0].Rows[0]["fax"].ToString() + " </strong> </li>";
+            s = s + "<li>Fax : <strong>" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["fax"].ToString()) + " </strong> </li>";
         }
 
         if (DS.Tables[0].Rows[0]["email"].ToString().Length > 0
             && !DS.Tables[0].Rows[0]["email"].ToString().Equals("N/A"))
         {
-            s = s + "<li>Email : <a href='mailto:" + DS.Tables[0].Rows[0]["email"].ToString() + "'><strong>" + DS.Tables[0].Rows[0]["email"].ToString() + " </strong></a> </li>";
+            s = s + "<li>Email : <a href='mailto:" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["email"].ToString()) + "'><strong>" + HttpUtility.HtmlEncode(DS.Tables[0].Rows[0]["email"].ToString()) + " </strong></a> </li>";
         }
 
         if (DS.Tables[0].Rows[0]["Url"].ToString().Length > 0
@@ -50,7 +50,7 @@ public class clsConnectKH
             sUrl = "";
             for (int i = 0; i < arrayCharValues.Length; i++)
             {
-                sUrl = sUrl + "<a href='" + arrayCharValues[i] + "'>" + arrayCharValues[i] + "</a> ,";
+                sUrl = sUrl + "<a href='" + clsConnect.LinkTarget(arrayCharValues[i]) + "'>" + HttpUtility.HtmlEncode(arrayCharValues[i]) + "</a> ,";
             }
             sUrl = sUrl.TrimEnd(cSplit);
 

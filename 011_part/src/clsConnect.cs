@@ -55,7 +55,7 @@ public class clsConnect
     {
         return HttpUtility.HtmlEncode(Convert.ToString(value));
     }
-    private static string LinkTarget(string url)
+    internal static string LinkTarget(string url)
     {
         Uri uri;
         if (Uri.TryCreate(url, UriKind.Absolute, out uri) && uri.Scheme != Uri.UriSchemeHttp && uri.Scheme != Uri.UriSchemeHttps)
