@@ -124,7 +124,7 @@ public class clsConnectKH3
             sPrice = SetPrice(DT.Rows[i]["NewPrice"], DT.Rows[i]["UnitPrice"].ToString());
             if (sPrice.Length > 0)
             {
-                if (double.Parse(sPrice.Replace(".", "")) > 0.1)
+                if (Convert.ToDouble(DT.Rows[i]["NewPrice"]) > 0.1)
                 {
                     sPrice += " " + DT.Rows[i]["UnitPrice"];
                 }
@@ -163,7 +163,7 @@ public class clsConnectKH3
             }
 
             strS = strSearch.Replace("\"", "");
-            strS = strS + (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strS, "<font color='blue'>" + strS + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br />";
+            sText += (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strS, "<font color='blue'>" + strS + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br />";
 
             sText += "<a href='?L=ChiTietSP&DMSP=" + DT.Rows[i]["Id_Global"].ToString() + "&DSSP=" + DT.Rows[i]["id"].ToString() + "'><b>Xem chi tiết</b></a>";
             sText += "</td>";
@@ -774,10 +774,10 @@ public class clsConnectKH3
         if (strText.LastIndexOf("\"") + 1 != strText.Length)
         {
             j = strText.LastIndexOf(Temp[i - 1]);
-            if ((strText.Length - (j - Temp[i - 1].Length)) > 0)
+            if ((strText.Length - (j + Temp[i - 1].Length + 1)) > 0)
             {
                 sText = " OR " + sTitle + " Like N'%";
-                sText = sText + strText.Substring(strText.Length - j - (Temp[i - 1].Length - 1)).Replace("'", "''") + "%' ";
+                sText = sText + strText.Substring(j + Temp[i - 1].Length + 1).Replace("'", "''") + "%' ";
             }
         }
         return sText;
