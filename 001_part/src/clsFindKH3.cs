@@ -63,10 +63,10 @@ public class clsFindKH3
             {
                 if (strlive[i].Length > 0)
                 {
-                    c1.CN(strlive, sTitle, i);
+                    SQLstr += c1.CN(strlive, sTitle, i);
                 }
             }
-            c1.CN_(strText, strlive, sTitle, i);
+            SQLstr += c1.CN_(strText, strlive, sTitle, i);
         }
         else
         {
