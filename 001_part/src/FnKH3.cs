@@ -350,11 +350,13 @@ public class FnKH3
 			Cmd.Parameters["@Mail"].Value = sMail;
 			Cmd.Connection.Open();
 			Cmd.ExecuteNonQuery();
+			Cmd.Connection.Close();
 			return 2;
 		}
 		catch (SqlException exSQL)
 		{
-			HttpContext.Current.Response.Write(exSQL);
+			System.Diagnostics.Trace.TraceError(exSQL.ToString());
+			Conn.Close();
 			return 0;
 		}
 	}

@@ -51,11 +51,13 @@ public class StorePageBuilder
             
             objComm.Connection.Open();
             objComm.ExecuteNonQuery();
+            objComm.Connection.Close();
             
             return 2;
         }
         catch (SqlException ex) {
-            HttpContext.Current.Response.Write(ex);
+            System.Diagnostics.Trace.TraceError(ex.ToString());
+            Conn.Close();
             return 0;
 		}		
     }
@@ -515,6 +517,7 @@ public class StorePageBuilder
     			h = x.Height;
     			w = x.Width; 
     		}
+    		x.Dispose();
     		return "<img id=imgTitle src='"+sPic+"' width="+w+" height="+h+" class='im-border' />";
         }
         catch(System.Exception)
@@ -671,10 +674,10 @@ public class StorePageBuilder
         if(strText.LastIndexOf("\"") + 1 != strText.Length)
         {
             j = strText.LastIndexOf(Temp[i-1]);
-            if(strText.Length - (j - Temp[i-1].Length) > 0)
+            if(strText.Length - (j + Temp[i-1].Length) > 0)
             {
                 strSql = " OR " + sTitle + " = ";                        
-                strSql = strSql + strText.Substring(strText.Length - (j - (Temp[i-1].Length - 1))) + " ";                                                            
+                strSql = strSql + strText.Substring(j + Temp[i-1].Length) + " ";
             }
         }
         return strSql;
