@@ -617,7 +617,7 @@ public class FnKH3
 			int index = str.Length - 1;
 			int difference = index - (number);
 			lastSpaceIndex = str.LastIndexOf(" ", number, index - difference);
-			output = str.Substring(0, lastSpaceIndex + 1);
+			output = str.Substring(0, lastSpaceIndex >= 0 ? lastSpaceIndex + 1 : number);
 			output += "...";
 		}
 		return output;

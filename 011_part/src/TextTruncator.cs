@@ -15,7 +15,7 @@ public class TextTruncator
                 int lastIndex = str.Length - 1;
                 int offset = lastIndex - number;
                 int index = str.LastIndexOf(" ", number, lastIndex - offset);
-                result = str.Substring(0, index + 1);
+                result = str.Substring(0, index >= 0 ? index + 1 : number);
                 result = result.Replace("\"", "\\\"");
                 result = result + "...";
             }

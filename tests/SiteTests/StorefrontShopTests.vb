@@ -40,6 +40,8 @@ Public Class StorefrontShopTests
         Dim newName = Unique("new"), featured = Unique("hot"), banner = Unique("b"), link = Unique("link"), nick = Unique("nick")
         Dim id = Product(child, newName, status:=1)
         Product(child, featured, status:=6)
+        Dim model = Unique("Model-") & "-Smart-TV-4K-55-inch-Ultra-HD-2019-edition"
+        Product(child, model, status:=1)
         Insert("insert into tblLeftRight (id_store, LR, url, imagetext) values (1, 0, 'http://l.example', @p0)", "tblLeftRight", banner & "L.jpg")
         Insert("insert into tblLeftRight (id_store, LR, url, imagetext) values (1, 1, 'http://r.example', @p0)", "tblLeftRight", banner & "R.jpg")
         Insert("insert into tblLink (id_store, name, url) values (1, @p0, 'http://w.example')", "tblLink", link)
@@ -47,6 +49,7 @@ Public Class StorefrontShopTests
         Dim browser = NewBrowser()
         Dim page = Text(GetPage(browser, "Index.aspx?lng=1"))
         Assert.Contains("<a onmouseover=""Tip('" & newName & "')"" href='?L=ChiTietSP&DMSP=" & child & "&DSSP=" & id & "'>", page)
+        Assert.Contains(">" & model.Substring(0, 50) & "...</a>", page)
         Assert.Contains("<img src='1/trangchu/" & banner & "T.jpg'", page)
         Assert.Contains("<a href='?L=DMSP&DMSP=" & child & "'>", page)
         Assert.Contains("<img alt='' src='1/trangchu/" & banner & "L.jpg' />", page)
