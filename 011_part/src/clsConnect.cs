@@ -146,7 +146,8 @@ public class clsConnect
                                     Text += "Giá tham khảo:  <span class='estore-name'><a>" + strPrice + "</a></span><br />";
                                 
                                 strSearch = strSearch.Replace("\"","");
-                                Detail = strSearch + (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strSearch, "<font color='blue'>" + strSearch + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br />";//Thay thế TỪ THEO YÊU CẦU
+                                Detail = (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strSearch, "<font color='blue'>" + strSearch + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br />";//Thay thế TỪ THEO YÊU CẦU
+                                Text += Detail;
 
                                 Text += "<a href='?L=ChiTietSP&DMSP=" + DT.Rows[i]["Id_Global"].ToString() + "&DSSP=" + DT.Rows[i]["id"].ToString() + "'><b>Xem chi tiết</b></a>";
                                 Text += "</td>";
@@ -741,10 +742,10 @@ public class clsConnect
         if (strText.LastIndexOf("\"") + 1 != strText.Length)
         {
             int iPos = strText.LastIndexOf(Temp[i - 1]);
-            if ((strText.Length - (iPos - Temp[i - 1].Length)) > 0)
+            if ((strText.Length - (iPos + Temp[i - 1].Length)) > 0)
             {
                 strRes = " OR " + sTitle + " Like N'%";
-                strRes = strRes + strText.Substring(strText.Length - iPos - (Temp[i - 1].Length - 1)).Replace("'", "''") + "%' ";
+                strRes = strRes + strText.Substring(iPos + Temp[i - 1].Length).Replace("'", "''") + "%' ";
             }
         }
         return strRes;
@@ -851,7 +852,8 @@ public class clsConnect
                 Text += "Giá tham khảo:  <span class='estore-name'><a>" + strPrice + "</a></span><br />";
 
             strSearch = strSearch.Replace("\"", "");
-            Detail = strSearch + (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strSearch, "<font color='blue'>" + strSearch + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br /><br />";//Thay thế TỪ THEO YÊU CẦU
+            Detail = (FlagDetail == 1 ? DT.Rows[i]["ShortDetail"].ToString().Replace(strSearch, "<font color='blue'>" + strSearch + "</font>") : DT.Rows[i]["ShortDetail"].ToString()) + "<br /><br />";//Thay thế TỪ THEO YÊU CẦU
+            Text += Detail;
 
             Text += "<input type='button' value='Chỉnh sửa' onclick=\"EditData('?L=ChiTietSP&DMSP=" + DT.Rows[i]["Id_Global"] + "&DSSP=" + DT.Rows[i]["id"] + "')\"/>";
             Text += "&nbsp;&nbsp;&nbsp;&nbsp;<input type='button' value=' Xóa ' onclick=\"DeleteData('?L=DMSP&DMSP=" + DT.Rows[i]["Id_Global"] + "&DSSP=" + DT.Rows[i]["id"] + "')\"/>";
