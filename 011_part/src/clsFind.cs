@@ -53,10 +53,10 @@ public class clsFind
             {
                 if (strSplit[i].Length > 0)
                 {
-                    c1.BuildConditionClause(strSplit, sTitle, i);
+                    strFT += c1.BuildConditionClause(strSplit, sTitle, i);
                 }
             }
-            c1.BuildConditionRemainder(strText, strSplit, sTitle, i);
+            strFT += c1.BuildConditionRemainder(strText, strSplit, sTitle, i);
         }
         else
         {
