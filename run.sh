@@ -13,7 +13,7 @@ DB_PORT=14330
 
 build() {
   # App (the VB parts) and, on it, the ASP.* parts 006-008, each an assembly with its own string resource.
-  dotnet build 008_ASP/src/App.vbproj -c Release -nologo -v q
+  dotnet build App008/App008.vbproj -c Release -nologo -v q
   dotnet build stubs/SqlServerStandIn -c Release -nologo -v q
 }
 

@@ -1,6 +1,6 @@
-// Stand-in for the Security helper that 011_part's clsConnect uses to decrypt its TripleDES-encrypted
+// Stand-in for the Security helper that clsConnect uses to decrypt its TripleDES-encrypted
 // connection string. The owner forbids a working decoder in this project, so it refuses with a clear
-// exception. Nothing else in the program uses 011_part.
+// exception.
 using System;
 
 public static class Security
