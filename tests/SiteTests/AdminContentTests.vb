@@ -1,7 +1,7 @@
 Imports System.Net.Http
 Imports Xunit
 
-' Admin content (issue 7): what the admin saves through Admin.aspx and its iframe pages, seen on the storefront.
+' Admin content: what the admin saves through Admin.aspx and its iframe pages, seen on the storefront.
 Public Class AdminContentTests
     Private Shared ReadOnly Gif As Byte() = {&H47, &H49, &H46, &H38, &H39, &H61, 1, 0, 1, 0, 0, 0, 0, &H3B}
 

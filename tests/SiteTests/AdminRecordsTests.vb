@@ -4,7 +4,7 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' Admin records (issue 8): contacts, orders, accounts, downloads, music, links, members, real-estate requests.
+' Admin records: contacts, orders, accounts, downloads, music, links, members, real-estate requests.
 Public Class AdminRecordsTests
     Const Done As String = "Cập nhật thông tin hoàn tất.", Adm As String = "Admin.aspx?L="
 
