@@ -660,8 +660,8 @@ public class StorePageBuilder
         }
         else
         {
-            if(i <= 1) strselect = sTitle + " = " + Temp[i].ToString() + " ";
-            else strselect = strselect + Temp[i].ToString() + " ";
+            if(i <= 1) strselect = sTitle + " = " + Temp[i] + " ";
+            else strselect = strselect + Temp[i] + " ";
         }
         return strselect;
     }

@@ -458,9 +458,9 @@ public class cls1KH3
         else
         {
             if (i <= 1)//lan dau
-                sWhere = sTitle + " = " + Temp[i].ToString() + " ";
+                sWhere = sTitle + " = " + Temp[i] + " ";
             else
-                sWhere = sWhere + Temp[i].ToString() + " ";
+                sWhere = sWhere + Temp[i] + " ";
         }
         return sWhere;
 	}

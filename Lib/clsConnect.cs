@@ -595,7 +595,7 @@ public class clsConnect
         String imgSmail, strWh;
         int wimg, hizmg;
         int RecCount = DS.Tables[0].Rows.Count;
-        if (int.Parse(RecCount.ToString()) == 1)
+        if (RecCount == 1)
         {
             return "";
         }
@@ -717,22 +717,22 @@ public class clsConnect
         string strRes = "";
         if (Temp[i].Length > 0)
         {
-            if (Temp[i].Trim().ToString() == "+")
+            if (Temp[i].Trim() == "+")
                 strRes = strRes + " OR " + sTitle + " Like N'%";
             else
-                if (Temp[i].Trim().ToString() == "")
+                if (Temp[i].Trim() == "")
                 strRes = strRes + " OR " + sTitle + " Like N'%";
             else
-                    if (Temp[i].Trim().ToString() == "-")
+                    if (Temp[i].Trim() == "-")
                 strRes = strRes + " And " + sTitle + " Not Like N'%";
             else
-                        if (Temp[i].Trim().ToString() == "&")
+                        if (Temp[i].Trim() == "&")
                 strRes = strRes + " And " + sTitle + " Like N'%";
             else
                             if (i > 1)
-                strRes = strRes + Temp[i].ToString().Replace("'", "''") + "%' ";
+                strRes = strRes + Temp[i].Replace("'", "''") + "%' ";
             else
-                strRes = sTitle + " Like N'%" + Temp[i].ToString().Replace("'", "''") + "%' ";
+                strRes = sTitle + " Like N'%" + Temp[i].Replace("'", "''") + "%' ";
         }
         return strRes;
     }

@@ -623,7 +623,7 @@ public class clsConnectKH3
         Cmd = new SqlDataAdapter(sSQL, Conn);
         DS = new DataSet();
         Cmd.Fill(DS);
-        if (int.Parse(DS.Tables[0].Rows.Count.ToString()) == 1)
+        if (DS.Tables[0].Rows.Count == 1)
         {
             return "";
         }
@@ -737,19 +737,19 @@ public class clsConnectKH3
         string sText = "";
         if (Temp[i].Length > 0)
         {
-            if (Temp[i].Trim().ToString() == "+")
+            if (Temp[i].Trim() == "+")
             {
                 sText = sText + " OR " + sTitle + " Like N'%";
             }
-            else if (Temp[i].Trim().ToString() == "")
+            else if (Temp[i].Trim() == "")
             {
                 sText = sText + " OR " + sTitle + " Like N'%";
             }
-            else if (Temp[i].Trim().ToString() == "-")
+            else if (Temp[i].Trim() == "-")
             {
                 sText = sText + " And " + sTitle + " Not Like N'%";
             }
-            else if (Temp[i].Trim().ToString() == "&")
+            else if (Temp[i].Trim() == "&")
             {
                 sText = sText + " And " + sTitle + " Like N'%";
             }
@@ -757,11 +757,11 @@ public class clsConnectKH3
             {
                 if (i <= 1)
                 {
-                    sText = sTitle + " Like N'%" + Temp[i].ToString().Replace("'", "''") + "%' ";
+                    sText = sTitle + " Like N'%" + Temp[i].Replace("'", "''") + "%' ";
                 }
                 else
                 {
-                    sText += Temp[i].ToString().Replace("'", "''") + "%' ";
+                    sText += Temp[i].Replace("'", "''") + "%' ";
                 }
             }
         }

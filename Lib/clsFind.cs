@@ -74,7 +74,7 @@ public class clsFind
         string strCells = "";
         int Id_Color = 0;
         int Count = DS.Tables[0].Rows.Count;
-        if (int.Parse(Count.ToString()) == 1)
+        if (Count == 1)
         {
             return "";
         }

@@ -83,7 +83,7 @@ public class clsFindKH3
         string textall = "";
         string tk = "";
         int SL = 0;
-        if (int.Parse(DS.Tables[0].Rows.Count.ToString()) == 1)
+        if (DS.Tables[0].Rows.Count == 1)
         {
             return "";
         }
