@@ -160,7 +160,7 @@ Public Class store_solredex1_AdminChiTiet
         Dim ds As New DataSet
         Try
             da = New SqlDataAdapter("dvt_LoadSanPham1", cnn.Conn)
-            da = cnn.SD4(da, Index)
+            da = cnn.AddIdParameter(da, Index)
             da.Fill(ds)
             ID_DMSP = ds.Tables(0).Rows(0)("id_Global")
             txtCode.Value = ds.Tables(0).Rows(0)("code")

@@ -123,7 +123,7 @@ Partial Class Control_ctrlHeaderKH
         End Try
     End Function
 
-    Private Function SD5(ByVal Cmd As SqlDataAdapter, ByVal ID_Store As Integer) As SqlDataAdapter
+    Private Function AddStoreIdParameter(ByVal Cmd As SqlDataAdapter, ByVal ID_Store As Integer) As SqlDataAdapter
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure
         Cmd.SelectCommand.Parameters.Add(New SqlParameter("@Id_Stores", SqlDbType.Int, 4))
         Cmd.SelectCommand.Parameters("@Id_Stores").Value = ID_Store

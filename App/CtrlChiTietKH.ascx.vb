@@ -267,7 +267,7 @@ Partial Class store_solredex1_CtrlChiTietKH
         Dim strImageOrg As String = ""
         Try
             daProduct = New SqlDataAdapter("dvt_LoadSmallImage", New Connector().conn)
-            daProduct = FnKH3.SD4(daProduct, Index)
+            daProduct = FnKH3.AddIdParameter(daProduct, Index)
             dsProduct = New DataSet()
             daProduct.Fill(dsProduct)
             If dsProduct.Tables(0).Rows.Count <= 0 Then Return ""
@@ -284,7 +284,7 @@ Partial Class store_solredex1_CtrlChiTietKH
         Dim Category As String = Index
         Try
             Dim daProduct As SqlDataAdapter = New SqlDataAdapter("dvt_LoadSanPham1", New Connector().conn)
-            daProduct = FnKH3.SD4(daProduct, Index)
+            daProduct = FnKH3.AddIdParameter(daProduct, Index)
             daProduct.Fill(ds)
             ID_DMSP = ds.Tables(0).Rows(0)("id_Global")
             If ds.Tables(0).Rows(0)("Detail") <> "" Then
@@ -480,7 +480,7 @@ Partial Class store_solredex1_CtrlChiTietKH
             Dim ds As DataSet = New DataSet()
             Dim str As String = ""
             Dim daMenu As SqlDataAdapter = New SqlDataAdapter("dvt_LoadSanPham1", New Connector().conn)
-            daMenu = FnKH3.SD4(daMenu, iPageIndex)
+            daMenu = FnKH3.AddIdParameter(daMenu, iPageIndex)
 
             daMenu.Fill(ds)
             str = ds.Tables(0).Rows(0)("Name")
@@ -500,7 +500,7 @@ Partial Class store_solredex1_CtrlChiTietKH
         Dim TT As String = ""
         Try
             Dim daProduct As SqlDataAdapter = New SqlDataAdapter("dvt_LoadSanPham1", New Connector().conn)
-            daProduct = FnKH3.SD4(daProduct, Index)
+            daProduct = FnKH3.AddIdParameter(daProduct, Index)
             daProduct.Fill(ds)
 
             Dim ds1 As DataSet = New Connector().getDataDS("select * from tblprotype where id_status=" & CInt(ds.Tables(0).Rows(0)("status")), Nothing, False)
@@ -531,7 +531,7 @@ Partial Class store_solredex1_CtrlChiTietKH
             Dim iNohinh As Integer = 0
             TT = "<span class='product-detail-image-title'><strong>" & ds.Tables(0).Rows(0)("Name") & "</strong></span>"
             TT &= "<div class='product-d1-cont'>"
-            TT &= FnKH3.V1(0, Index, New Connector().conn, Id_Stores & "/sanpham/")
+            TT &= FnKH3.BuildLargeImages(0, Index, New Connector().conn, Id_Stores & "/sanpham/")
             ' The placeholder picture marks a product without an image; the zoom link is then left
             ' out.
             If InStr(1, TT, "../store/images/no-pic/np2.gif") > 0 Then iNohinh = 1
@@ -950,7 +950,7 @@ Partial Class store_solredex1_CtrlChiTietKH
         Try
             Dim ds As DataSet = New DataSet()
             Dim daProduct As SqlDataAdapter = New SqlDataAdapter("dvt_LoadSanPham3", New Connector().conn)
-            daProduct = FnKH3.SD5(daProduct, Id_Stores)
+            daProduct = FnKH3.AddStoreIdParameter(daProduct, Id_Stores)
             daProduct.SelectCommand.Parameters.Add(New SqlParameter("@Id_Global", SqlDbType.Int, 4))
             daProduct.SelectCommand.Parameters("@Id_Global").Value = globalId
             daProduct.Fill(ds)
@@ -963,7 +963,7 @@ Partial Class store_solredex1_CtrlChiTietKH
                     tt1 += "<div class='product-item'>"
                     tt1 += "<a onmouseover=""Tip('" & ds.Tables(0).Rows(i)("Name").ToString() & "')"" href='?L=ChiTietSP&DMSP=" & ds.Tables(0).Rows(i)("idGlobal").ToString() & "&DSSP=" & ds.Tables(0).Rows(i)("id").ToString() & "'>"
                     tt1 += FnKH3.splitString(ds.Tables(0).Rows(i)("Name").ToString, 14) & "</a><br />"
-                    strImage = FnKH3.CP(ds, i)
+                    strImage = FnKH3.ProductImagePath(ds, i)
                     tt1 += "<a href='?L=ChiTietSP&DMSP=" & ds.Tables(0).Rows(i)("idGlobal").ToString() & "&DSSP=" & ds.Tables(0).Rows(i)("id").ToString() & "'>"
                     tt1 += "<img alt='' src='" & strImage & "' class='im-border' width=98 height=98 /></a><br />"
 

@@ -79,7 +79,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
         Try
             Dim sUrl As String = hUrl.Value
             Dim DA As New SqlClient.SqlDataAdapter("dvt_LoadSanPham1", New Connector().conn)
-            DA = FnKH3.SD4(DA, Index)
+            DA = FnKH3.AddIdParameter(DA, Index)
             DA.Fill(DS)
             If DS.Tables.Count > 0 Then
                 ID_DMSP = DS.Tables(0).Rows(0)("id_Global")

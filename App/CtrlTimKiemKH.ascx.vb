@@ -73,7 +73,7 @@ Public Class store_solredex1_CtrlTimKiemKH
         End If
 
         strStyleFind = CStr(Me.ViewState("StyleFind"))
-        FnKH3.SAT(Me.Text1, "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
+        FnKH3.AddHtmlAttribute(Me.Text1, "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
         If (Id_Stores = 2) Then
             aSP.InnerHtml = aSP.InnerHtml.Replace("Tìm kiếm", "find")
             aSP.InnerHtml &= ": " & Server.HtmlEncode(Request("k"))
@@ -230,7 +230,7 @@ Public Class store_solredex1_CtrlTimKiemKH
                 ' L là số lượng trang tối đa hiển thị ở bên trái danh sách trang:
                 L = B
                 If B > 1 Then
-                    Div4.InnerHtml &= cConn.LP("Search", P, Id_Stores, StyleFind, Script_Name, NumPage, 2, B, L)
+                    Div4.InnerHtml &= cConn.BuildPager("Search", P, Id_Stores, StyleFind, Script_Name, NumPage, 2, B, L)
                 Else
                     Div4.InnerHtml = ""
                 End If
@@ -480,7 +480,7 @@ Public Class store_solredex1_CtrlTimKiemKH
         Dim tFullImage As String = ""
         Try
             Dim daf As New SqlClient.SqlDataAdapter("dvt_LoadSmallImage", cConn.Conn)
-            daf = cConn.SD4(daf, Index)
+            daf = cConn.AddIdParameter(daf, Index)
             dsProduct = New DataSet
             daf.Fill(dsProduct)
             If dsProduct.Tables(0).Rows.Count > 0 Then

@@ -36,7 +36,7 @@ Partial Class Index
     Function ListKey() As String
         Try
             Dim adp As New SqlClient.SqlDataAdapter("dvt_LoadDanhMucSanPham", New Connector().conn)
-            adp = FnKH3.SD1(adp, Id_Stores)
+            adp = FnKH3.AddStoreParameter(adp, Id_Stores)
             Dim Ds_DMSP As New System.Data.DataSet
             adp.Fill(Ds_DMSP, "Table")
             Dim sRet, seach As String, row As DataRow
@@ -58,7 +58,7 @@ Partial Class Index
     Function ListKey1() As String
         Try
             Dim adp As New SqlClient.SqlDataAdapter("dvt_LoadDanhMucSanPham", New Connector().conn)
-            adp = FnKH3.SD1(adp, Id_Stores)
+            adp = FnKH3.AddStoreParameter(adp, Id_Stores)
             Dim Ds_DMSP As New System.Data.DataSet
             adp.Fill(Ds_DMSP, "Table")
             Dim sRet, seach As String, row As DataRow

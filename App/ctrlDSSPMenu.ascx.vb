@@ -110,7 +110,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
         Id_Global = Me.ViewState("Id_Global")
         NumPage = Me.ViewState("N")
         Script_Name = Me.ViewState("Script_Name")
-        FnKH3.SAT(Text1, "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
+        FnKH3.AddHtmlAttribute(Text1, "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
     End Sub
 #End Region
 #Region "Lấy dữ liệu từ file xml"
@@ -572,7 +572,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
 
         Try
             dA4 = New SqlDataAdapter("dvt_LoadSmallImage", cConn.Conn)
-            dA4 = cConn.SD4(dA4, Index)
+            dA4 = cConn.AddIdParameter(dA4, Index)
             dS4 = New DataSet
             dA4.Fill(dS4)
 

@@ -126,7 +126,7 @@ Partial Class Control_ctrlHeaderKH
     ''' <summary>
     ''' Changes the given adapter in place and returns it, so its SelectCommand must already exist.
     ''' </summary>
-    Private Function SD5(ByVal Cmd As SqlClient.SqlDataAdapter, ByVal ID_Store As Integer) As SqlClient.SqlDataAdapter
+    Private Function AddStoreIdParameter(ByVal Cmd As SqlClient.SqlDataAdapter, ByVal ID_Store As Integer) As SqlClient.SqlDataAdapter
         With Cmd
             .SelectCommand.CommandType = CommandType.StoredProcedure
             .SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@Id_Stores", SqlDbType.Int, 4))

@@ -97,7 +97,7 @@ Partial Class store_Admin_ctrlHeaderKHadmin
     ''' Changes the adapter it is given and returns that same one; SelectCommand must already be
     ''' set.
     ''' </summary>
-    Private Function SD5(ByVal Cmd As SqlClient.SqlDataAdapter, ByVal ID_Store As Integer) As SqlClient.SqlDataAdapter
+    Private Function AddStoreIdParameter(ByVal Cmd As SqlClient.SqlDataAdapter, ByVal ID_Store As Integer) As SqlClient.SqlDataAdapter
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure
         Cmd.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@Id_Stores", SqlDbType.Int, 4))
         Cmd.SelectCommand.Parameters("@Id_Stores").Value = ID_Store

@@ -252,7 +252,7 @@ Partial Class store_solredex1_ctrlHomeKH
         Dim da As SqlDataAdapter
         Try
             da = New SqlDataAdapter("dvt_LoadSmallImage", cConn.Conn)
-            da = cConn.SD4(da, Index)
+            da = cConn.AddIdParameter(da, Index)
             ds = New DataSet
             da.Fill(ds)
             If (ds.Tables(0).Rows.Count > 0) Then

@@ -68,7 +68,7 @@ Partial Class store_solredex1_ctrlKhuyenMaiKH
         Dim Str2 As String = ""
         ' nStart and nEnd are both inclusive, so both must be valid row indexes of DT.
         For i = nStart To nEnd
-            s = CP__(DT, i)
+            s = ProductImagePathFromTable(DT, i)
             sHTML = SetPrice(DT.Rows(i).Item("NewPrice"), DT.Rows(i).Item("UnitPrice").ToString())
             If sHTML.Length > 0 Then
                 ' SetPrice uses dots as group separators, so they are removed before parsing. For
@@ -116,7 +116,7 @@ Partial Class store_solredex1_ctrlKhuyenMaiKH
     ''' Returns "N/A" when Image is empty or "n/a" in any case. Otherwise it returns
     ''' ../store/{Id_Store}/{product setting}/{Image}.
     ''' </summary>
-    Function CP__(ByVal DT As DataTable, ByVal i As Integer) As String
+    Function ProductImagePathFromTable(ByVal DT As DataTable, ByVal i As Integer) As String
         If DT.Rows(i).Item("Image").ToString.Length = 0 Or DT.Rows(i).Item("Image").ToString.ToUpper = "N/A" Then
             Return "N/A"
         Else : Return "../store/" & DT.Rows(i).Item("Id_Store").ToString & "/" & ConfigurationManager.AppSettings("product") & "/" & DT.Rows(i).Item("Image").ToString

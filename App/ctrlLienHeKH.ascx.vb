@@ -221,12 +221,12 @@ Partial Class store_solredex1_ctrlLienHeKH
                 Alert.InnerHtml = "<script>alert('Các tập tin upload không hoàn tất: " & Chr(92) & "n" & sListErr & Chr(92) & "n" & Chr(92) & "nThông tin gửi không hoàn tất!')</script>"
                 Return 3
             End If
-            Return LH(Id_Stores, txtName.Text, txtAddress.Text, txtTel.Text, txtCellphone.Text, txtFax.Text, txtMessage.Value, sListFile)
+            Return SaveContact(Id_Stores, txtName.Text, txtAddress.Text, txtTel.Text, txtCellphone.Text, txtFax.Text, txtMessage.Value, sListFile)
         Catch ex As Exception
             Return 0
         End Try
     End Function
-    Public Function LH(ByVal Id_Stores As Integer, ByVal sN As String, ByVal sA As String, ByVal sT As String, ByVal sC As String, ByVal sF As String, ByVal sM As String, ByVal sFile As String) As Integer
+    Public Function SaveContact(ByVal Id_Stores As Integer, ByVal sN As String, ByVal sA As String, ByVal sT As String, ByVal sC As String, ByVal sF As String, ByVal sM As String, ByVal sFile As String) As Integer
         Dim Comm As SqlClient.SqlCommand
         Dim ds As New DataSet()
         Dim sSql As String = "INSERT INTO TblContact (Id_Store, Name, Address, Tel, Cellphone, Fax, Message,data1) VALUES(@Id_Store, @Name, @Address,@Tel ,@Cellphone ,@Fax ,@Message,@data1)"
@@ -271,7 +271,7 @@ Partial Class store_solredex1_ctrlLienHeKH
             End If
             Dim k As Integer
             If txtK.Text = hide.Value.Substring(hide.Value.Length - 5, 5) Then
-                k = FnKH3.LH(Id_Stores, txtName.Text, txtAddress.Text, txtTel.Text, txtCellphone.Text, txtFax.Text, txtMessage.Value, txtMail.Text, cConn.Conn) 'gui thong tin lien he
+                k = FnKH3.SaveContact(Id_Stores, txtName.Text, txtAddress.Text, txtTel.Text, txtCellphone.Text, txtFax.Text, txtMessage.Value, txtMail.Text, cConn.Conn) 'gui thong tin lien he
                 Session.Remove("CaptchaImageText")
             Else
                 txtK.Text = ""

@@ -202,7 +202,7 @@ Partial Public Class Control_ctrlRightKH
         Try
             Dim oCommand As SqlDataAdapter = New SqlDataAdapter("dvt_LoadTTKH", New Connector().conn)
 
-            oCommand = FnKH3.SD1(oCommand, Id_Stores)
+            oCommand = FnKH3.AddStoreParameter(oCommand, Id_Stores)
 
             Dim ds As New DataSet()
             oCommand.Fill(ds)

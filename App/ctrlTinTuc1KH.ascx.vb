@@ -41,7 +41,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
         'Lấy dữ liệu cho Chi tiết Tin Tức
         Try
             Dim sql As SqlClient.SqlDataAdapter = New SqlClient.SqlDataAdapter("dvt_LoadChiTietTT", cConn.Conn)
-            sql = cConn.SD4(sql, Index)
+            sql = cConn.AddIdParameter(sql, Index)
             Dim ds As DataSet = New DataSet
             sql.Fill(ds)
             Dim Str As String = ""
@@ -49,7 +49,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
                 'Tên của Tin Tức
                 CTMT.InnerHtml = ds.Tables(0).Rows(0).Item("name").ToString
                 'Danh sách Tin Tức
-                Str += FnKH3.TT1(ds)
+                Str += FnKH3.BuildNewsDetail(ds)
                 'Danh sách Tin Tức
                 Str += LoadDSTT()
                 Str += "<div style='clear:both'></div>"
@@ -78,7 +78,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
 
             ds = New Connector().getDataDS("dvt_LoadTT", cThamSo, True)
             If ds.Tables(0).Rows.Count > 0 Then
-                Str = FnKH3.TT(ds, Id_Stores, Index)
+                Str = FnKH3.BuildRelatedNews(ds, Id_Stores, Index)
             Else
                 Str = ""
             End If

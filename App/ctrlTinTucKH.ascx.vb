@@ -102,7 +102,7 @@ Partial Class store_solredex1_ctrlTinTucKH
             DIV4.InnerHtml = "Trang " & n.ToString() & " / " & Number_of_Pages.ToString & "&nbsp;&nbsp;&nbsp;"
             Dim i1 As Integer = Number_of_Pages
             If Number_of_Pages > 1 Then
-                DIV4.InnerHtml = DIV4.InnerHtml & cConn.LP2("TT", n, Id_Stores, Script_Name, MODE_RESULTS, Number_of_Pages, i1)
+                DIV4.InnerHtml = DIV4.InnerHtml & cConn.BuildPagerSimple("TT", n, Id_Stores, Script_Name, MODE_RESULTS, Number_of_Pages, i1)
             Else
                 ' A single page shows neither the page counter nor the page links.
                 DIV4.InnerHtml = ""

@@ -56,12 +56,12 @@ Public Class store_solredex1_ctrlTuyenDungKH
     Sub ListView(ByVal Id_Stores As Integer)
         Try
             Dim da As New SqlDataAdapter("dvt_LoadTTTD", cConn.Conn)
-            da = cConn.SD1(da, Id_Stores)
+            da = cConn.AddStoreParameter(da, Id_Stores)
             Dim ds As New DataSet()
             da.Fill(ds)
             Dim tin As String = ""
             If ds.Tables(0).Rows.Count > 0 Then
-                TuyenDung.InnerHtml = cConn.EndIF_1(ds)
+                TuyenDung.InnerHtml = cConn.BuildRecruitList(ds)
             Else
                 TuyenDung.InnerHtml = ""
             End If

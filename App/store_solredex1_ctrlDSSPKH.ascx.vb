@@ -129,7 +129,7 @@ Partial Class store_solredex1_ctrlDSSPKH
         Script_Name = ViewState("Script_Name")
 
 
-        FnKH3.SAT(CType(Text1, Object), "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
+        FnKH3.AddHtmlAttribute(CType(Text1, Object), "onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {return false;}} else {return true;}; ")
 
     End Sub
 
@@ -226,7 +226,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             Dim strSQL As String = ""
             strSQL = "dvt_LoadDSSP"
             Dim myDataAdapter As New SqlDataAdapter(strSQL, (New Connector).conn)
-            myDataAdapter = FnKH3.SD(myDataAdapter, Id_Stores, Id_Global)
+            myDataAdapter = FnKH3.AddStoreProductParameters(myDataAdapter, Id_Stores, Id_Global)
             Dim myDataSet As New DataSet
             myDataAdapter.Fill(myDataSet)
 
@@ -249,7 +249,7 @@ Partial Class store_solredex1_ctrlDSSPKH
                 NP.InnerHtml = "Trang <b>" + iPage.ToString + "</b>/" + totalpage.ToString
                 currentpage = totalpage
                 If totalpage > 1 Then ' Display Page at below
-                    Div4.InnerHtml &= FnKH3.LP1("DMSP", iPage, Id_Stores, Script_Name, NumPage, 2, totalpage, currentpage, Id_Global)
+                    Div4.InnerHtml &= FnKH3.BuildPagerWithProduct("DMSP", iPage, Id_Stores, Script_Name, NumPage, 2, totalpage, currentpage, Id_Global)
                 Else
                     Div4.InnerHtml = ""
 
@@ -651,7 +651,7 @@ Partial Class store_solredex1_ctrlDSSPKH
         Dim SmallImage As String = ""
         Try
             Dim myDataAdapter As New SqlDataAdapter("dvt_LoadSmallImage", cConn.Conn)
-            myDataAdapter = cConn.SD4(myDataAdapter, Index)
+            myDataAdapter = cConn.AddIdParameter(myDataAdapter, Index)
             myDataSet = New DataSet
             myDataAdapter.Fill(myDataSet)
             If myDataSet.Tables(0).Rows.Count <= 0 Then

@@ -182,8 +182,8 @@ public class FnKH3
 
 
 
-	#region V1
-	public static string V1(int Id_Supplier, int Index, SqlConnection Conn, string sPath)
+	#region BuildLargeImages
+	public static string BuildLargeImages(int Id_Supplier, int Index, SqlConnection Conn, string sPath)
 	{
 		SqlDataAdapter Cmd;
 		DataSet DS = new DataSet();
@@ -241,7 +241,7 @@ public class FnKH3
 			return "";
 		}
 	}
-	#endregion V1
+	#endregion BuildLargeImages
 	#region SizePic
 	public static string SizePic(string sPath, string sPic)
 	{
@@ -280,18 +280,18 @@ public class FnKH3
 		}
 	}
 	#endregion
-	#region TT1
-	public static string TT1(DataSet DS)
+	#region BuildNewsDetail
+	public static string BuildNewsDetail(DataSet DS)
 	{
 		string tmp = "";
 		tmp += DS.Tables[0].Rows[0]["Detail"].ToString();
 		tmp += "<div class='padding'></div>";
 		return tmp;
 	}
-	#endregion TT1
+	#endregion BuildNewsDetail
 
-	#region CP___1
-	public static string CP___1(DataSet DS, int i, string sF)
+	#region NewEventImagePathWithFilter
+	public static string NewEventImagePathWithFilter(DataSet DS, int i, string sF)
 	{
 		if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() != "N/A" && DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() != "")
 		{
@@ -299,12 +299,12 @@ public class FnKH3
 		}
 		else return "";
 	}
-	#endregion CP___1
+	#endregion NewEventImagePathWithFilter
 
 
 
-	#region TT   Tin bai o trang chinh
-	public static string TT(DataSet DS, int Id_Stores, int index)
+	#region BuildRelatedNews   Tin bai o trang chinh
+	public static string BuildRelatedNews(DataSet DS, int Id_Stores, int index)
 	{
 		string tmp = "<div class=box-float-left >";
 		tmp += @"<span><b>Các tin đáng chú ý khác</b></span>";
@@ -318,10 +318,10 @@ public class FnKH3
 		tmp += "</div>";
 		return tmp;
 	}
-	#endregion TT
+	#endregion BuildRelatedNews
 	#region LienHe
 
-	public static int LH(int Id_Stores, string sN, string sA, string sT, string sC, string sF, string sM, string sMail, SqlConnection Conn)
+	public static int SaveContact(int Id_Stores, string sN, string sA, string sT, string sC, string sF, string sM, string sMail, SqlConnection Conn)
 	{
 		string SQL = "INSERT INTO TblContact (Id_Store, Name, Address, Tel, Cellphone, Fax, Message,Datecreate,Mail) VALUES(@Id_Store, @Name, @Address,@Tel ,@Cellphone ,@Fax ,@Message,@Datecreate,@Mail)";
 		try
@@ -361,8 +361,8 @@ public class FnKH3
 		}
 	}
 	#endregion LienHe	
-	#region SD1
-	public static SqlDataAdapter SD1(SqlDataAdapter Cmd, int Id_Stores)
+	#region AddStoreParameter
+	public static SqlDataAdapter AddStoreParameter(SqlDataAdapter Cmd, int Id_Stores)
 	{
 		Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
 		Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Stores", SqlDbType.Int, 4));
@@ -370,7 +370,7 @@ public class FnKH3
 
 		return Cmd;
 	}
-	#endregion SD1
+	#endregion AddStoreParameter
 	#region SetValueI
 	public static SqlCommand SetValueI(SqlCommand Cmd, int Id_Stores, string sText, int iNum)
 	{
@@ -511,8 +511,8 @@ public class FnKH3
 
 	#endregion LoadTitleTT
 
-	#region SD4
-	public static SqlDataAdapter SD4(SqlDataAdapter Cmd, int Index)
+	#region AddIdParameter
+	public static SqlDataAdapter AddIdParameter(SqlDataAdapter Cmd, int Index)
 	{
 		Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
 		Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id", SqlDbType.Int, 4));
@@ -520,9 +520,9 @@ public class FnKH3
 
 		return Cmd;
 	}
-	#endregion SD4
-	#region SD5
-	public static SqlDataAdapter SD5(SqlDataAdapter Cmd, int ID_Store)
+	#endregion AddIdParameter
+	#region AddStoreIdParameter
+	public static SqlDataAdapter AddStoreIdParameter(SqlDataAdapter Cmd, int ID_Store)
 	{
 		Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
 		Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Stores", SqlDbType.Int, 4));
@@ -530,9 +530,9 @@ public class FnKH3
 
 		return Cmd;
 	}
-	#endregion SD5
+	#endregion AddStoreIdParameter
 	#region MT10S___
-	public static string MT(int ID_Store, string sL, SqlConnection Conn)
+	public static string BuildTopMenu(int ID_Store, string sL, SqlConnection Conn)
 	{
 		string sMenu = "<ul class=nav-active>";
 		sMenu += "<li><a href='http://portal.example'>Trang chủ chính</a></li>";
@@ -549,7 +549,7 @@ public class FnKH3
 		{
 			DataSet DS = new DataSet();
 			SqlDataAdapter Cmd = new SqlDataAdapter("dvt_LoadMenuTop", Conn);
-			Cmd = SD5(Cmd, ID_Store);
+			Cmd = AddStoreIdParameter(Cmd, ID_Store);
 			DS = new DataSet();
 			Cmd.Fill(DS, "Table");
 			if (DS.Tables["Table"].Rows.Count > 0)
@@ -604,7 +604,7 @@ public class FnKH3
 			return "";
 		}
 	}
-	#endregion MT
+	#endregion BuildTopMenu
 	#region splitString
 
 	public static string splitString(string str, int number)
@@ -624,8 +624,8 @@ public class FnKH3
 	}
 
 	#endregion splitString
-	#region CP    Hình ảnh slideshow
-	public static string CP(DataSet DS, int i)
+	#region ProductImagePath    Hình ảnh slideshow
+	public static string ProductImagePath(DataSet DS, int i)
 	{
 		if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() != "N/A")
 		{
@@ -635,11 +635,11 @@ public class FnKH3
 			return @"store/images/no-pic/np3.gif";
 	}
 
-	#endregion CP
+	#endregion ProductImagePath
 
-	#region LP    Số trang dùng cho 1 bảng
+	#region BuildPager    Số trang dùng cho 1 bảng
 
-	public static string LP(string L, int nPage, string Id_Stores, string StyleFind, string Script_Name, int NumPage, short MODE_RESULTS, int nPageCount, int nPageEnd)
+	public static string BuildPager(string L, int nPage, string Id_Stores, string StyleFind, string Script_Name, int NumPage, short MODE_RESULTS, int nPageCount, int nPageEnd)
 	{
 		int k;
 		string sLp = "";
@@ -652,16 +652,16 @@ public class FnKH3
 			sLp = sLp + "<A HREF=?L=Search&ST=" + StyleFind + "&N=" + NumPage + "&Mode=" + MODE_RESULTS + "&Page=" + (nPage + 1) + "><img src='images/last.gif' border=0 style='vertical-align:bottom' /></A> ";
 		return sLp;
 	}
-	#endregion LP
+	#endregion BuildPager
 	#region Sự kiện
 
-	public static void SAT(object obj, string S1, string S2)
+	public static void AddHtmlAttribute(object obj, string S1, string S2)
 	{
 		((HtmlControl)obj).Attributes.Add(S1, S2);
 	}
 	#endregion
-	#region SD
-	public static SqlDataAdapter SD(SqlDataAdapter Cmd, int Id_Stores, int Id_Global)
+	#region AddStoreProductParameters
+	public static SqlDataAdapter AddStoreProductParameters(SqlDataAdapter Cmd, int Id_Stores, int Id_Global)
 	{
 
 		Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
@@ -677,10 +677,10 @@ public class FnKH3
 		}
 		return Cmd;
 	}
-	#endregion SD
-	#region LP2    Trang cho 1 bảng
+	#endregion AddStoreProductParameters
+	#region BuildPagerSimple    Trang cho 1 bảng
 
-	public static string LP2(string L, int nPage, string Id_Stores, string Script_Name, short MODE_RESULTS, int nPageCount, int nPageEnd)
+	public static string BuildPagerSimple(string L, int nPage, string Id_Stores, string Script_Name, short MODE_RESULTS, int nPageCount, int nPageEnd)
 	{
 		int k;
 		string sLp = "";
@@ -704,10 +704,10 @@ public class FnKH3
 		}
 		return sLp;
 	}
-	#endregion LP2
-	#region LP1
+	#endregion BuildPagerSimple
+	#region BuildPagerWithProduct
 
-	public static string LP1(string L, int nPage, string Id_Stores, string Script_Name, int NumPage, short MODE_RESULTS, int nPageCount, int nPageEnd, int Id_Global)
+	public static string BuildPagerWithProduct(string L, int nPage, string Id_Stores, string Script_Name, int NumPage, short MODE_RESULTS, int nPageCount, int nPageEnd, int Id_Global)
 	{
 		int k;
 		string sLp = "";
@@ -728,7 +728,7 @@ public class FnKH3
 		}
 		return sLp;
 	}
-	#endregion LP1
+	#endregion BuildPagerWithProduct
 	#region  DisplayTotalRec
 	public static string DisplayTotalRec(int nPage, object DDListNPage, int nRecCount)
 	{
@@ -1102,7 +1102,7 @@ public class FnKH3
 		try
 		{
 			Cmd = new SqlDataAdapter("dvt_LoadSmallImage", new Connector().conn);
-			Cmd = SD4(Cmd, Index);
+			Cmd = AddIdParameter(Cmd, Index);
 			DS = new DataSet();
 			Cmd.Fill(DS);
 			if (DS.Tables[0].Rows.Count > 0)

@@ -9,7 +9,7 @@ public class cls1KH3
 	public cls1KH3()
 	{}
     
-    public int LH(int Id_Stores, string sN, string sA, string sT, string sC, string sF, string sM, SqlConnection Conn)
+    public int SaveContact(int Id_Stores, string sN, string sA, string sT, string sC, string sF, string sM, SqlConnection Conn)
     {
         clsConnectKH3 clsConnect = new clsConnectKH3();
         DataSet DS = new DataSet();
@@ -44,7 +44,7 @@ public class cls1KH3
             return 0;
         }
     }
-	public int CC(int Id_Stores,SqlConnection Conn)
+	public int UpdateVisitCounter(int Id_Stores,SqlConnection Conn)
 	{
        
         clsConnectKH3 clsConnect = new clsConnectKH3();
@@ -57,7 +57,7 @@ public class cls1KH3
 		try
 		{
             Adap = new SqlDataAdapter("dvt_CounterCustomer", Conn);
-            Adap = clsConnect.SD1(Adap, Id_Stores);
+            Adap = clsConnect.AddStoreParameter(Adap, Id_Stores);
 			Adap.Fill(DataTemp);
 			
 			if(DataTemp.Tables[0].Rows.Count > 0)
@@ -145,14 +145,14 @@ public class cls1KH3
 	}
 
 	//Creat Banner of Store
-	public string BT(int ID_Store, SqlConnection Conn)
+	public string BuildTopBanner(int ID_Store, SqlConnection Conn)
 	{
         try
         {
             clsConnectKH3 clsConnect = new clsConnectKH3();
             {
                 SqlDataAdapter Adap = new SqlDataAdapter("dvt_LoadBannerTop", Conn);
-                Adap = clsConnect.SD5(Adap, ID_Store);
+                Adap = clsConnect.AddStoreIdParameter(Adap, ID_Store);
                 DataSet DSTemp = new DataSet();
                 Adap.Fill(DSTemp);
                 if (DSTemp.Tables[0].Rows.Count > 0)
@@ -198,7 +198,7 @@ public class cls1KH3
 	}
 
 	//Creat Menu TOP of Store
-	public string MT(int ID_Store,string sL,SqlConnection Conn)
+	public string BuildTopMenu(int ID_Store,string sL,SqlConnection Conn)
 	{
         clsConnectKH3 clsConnect = new clsConnectKH3();
        
@@ -224,7 +224,7 @@ public class cls1KH3
                 //Create Menu
                 DataSet DataTemp = new DataSet();
                 SqlDataAdapter Adap = new SqlDataAdapter("dvt_LoadMenuTop", Conn);
-                Adap = clsConnect.SD5(Adap, ID_Store);
+                Adap = clsConnect.AddStoreIdParameter(Adap, ID_Store);
                 DataTemp = new DataSet();
                 Adap.Fill(DataTemp, "Table");
                 if (DataTemp.Tables["Table"].Rows.Count > 0)
@@ -288,7 +288,7 @@ public class cls1KH3
         }
 	}
 
-	public string MS(int ID_Store, SqlConnection Conn)
+	public string GetSupplierName(int ID_Store, SqlConnection Conn)
 	{
 		try
 		{
@@ -352,7 +352,7 @@ public class cls1KH3
 		}
 	}
 
-	public string V1(int Id_Supplier,int Index, SqlConnection Conn, string sPath)
+	public string BuildLargeImages(int Id_Supplier,int Index, SqlConnection Conn, string sPath)
 	{
 		//link hinh
 		string link1=sPath.Replace("solredex1", ""); 
@@ -421,13 +421,13 @@ public class cls1KH3
 			return "";
 		}
 	}
-	public string V3(int i,string P)
+	public string BuildImageDiv(int i,string P)
 	{
 		string strHTML = "<div id=img" + i + " > ";
 		strHTML = strHTML + "<img id=imgTitle alt='' src='" + P + "'  /></div>";
 		return strHTML;
 	}
-	public string V4(int i,string P)
+	public string BuildHiddenImageDiv(int i,string P)
 	{
 		string strHTML = "<div id=img" + i + " style='DISPLAY: none'> ";
 		strHTML = strHTML + "<img id=imgTitle alt='' src='" + P + "'  /></div>";
@@ -436,7 +436,7 @@ public class cls1KH3
 	
 	//Search
 	//Tim kiem VD : ABC And EFG -ASP +12 3456
-	public string CN(string[] Temp, string sTitle, int i)
+	public string BuildConditionClause(string[] Temp, string sTitle, int i)
 	{
 	    string sWhere = "";
         if (Temp[i].Trim() == "+")
@@ -465,7 +465,7 @@ public class cls1KH3
         return sWhere;
 	}
 	//OR phan tu cuoi cung
-	public string CN_(string strText, string[] Temp, string sTitle, int i)
+	public string BuildConditionRemainder(string strText, string[] Temp, string sTitle, int i)
 	{
 	    int iPos;
 	    string sWhere = "";

@@ -26,7 +26,7 @@ public class clsConnectKH3
         try
         {
             SqlDataAdapter Cmd = new SqlDataAdapter("dvt_LoadNews", Conn);
-            Cmd = SD1(Cmd, Id_Stores);
+            Cmd = AddStoreParameter(Cmd, Id_Stores);
 
             DataSet DS = new DataSet();
             Cmd.Fill(DS, "Table");
@@ -69,7 +69,7 @@ public class clsConnectKH3
         return url;
     }
 
-    public string LP(String L, Int32 nPage, String Id_Stores, String StyleFind, string Script_Name, Int32 NumPage, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd)
+    public string BuildPager(String L, Int32 nPage, String Id_Stores, String StyleFind, string Script_Name, Int32 NumPage, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd)
     {
         string sText = "";
         Int32 i;
@@ -120,7 +120,7 @@ public class clsConnectKH3
         string strS;
         for (i = nStart; i <= nEnd; i++)
         {
-            sPathImages = cF.CP__(DT, i);
+            sPathImages = cF.ProductImagePathFromTable(DT, i);
             sPrice = SetPrice(DT.Rows[i]["NewPrice"], DT.Rows[i]["UnitPrice"].ToString());
             if (sPrice.Length > 0)
             {
@@ -180,7 +180,7 @@ public class clsConnectKH3
         Int32 i;
         for (i = nStart; i <= nEnd; i++)
         {
-            sPathImages = cF.CP__(DT, i);
+            sPathImages = cF.ProductImagePathFromTable(DT, i);
             sPrice = SetPrice(DT.Rows[i]["NewPrice"], DT.Rows[i]["UnitPrice"].ToString());
             if (sPrice.Length > 0)
             {
@@ -227,7 +227,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public String LP1(String L, Int32 nPage, String Id_Stores, string Script_Name, Int32 NumPage, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd, Int32 Id_Global)
+    public String BuildPagerWithProduct(String L, Int32 nPage, String Id_Stores, string Script_Name, Int32 NumPage, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd, Int32 Id_Global)
     {
         String sText = "";
         Int32 i;
@@ -260,7 +260,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public SqlDataAdapter SD(SqlDataAdapter Cmd, int Id_Stores, int Id_Global)
+    public SqlDataAdapter AddStoreProductParameters(SqlDataAdapter Cmd, int Id_Stores, int Id_Global)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         if (Id_Stores > 0)
@@ -293,12 +293,12 @@ public class clsConnectKH3
             return ("Hiện thị  <b>1-" + ((DropDownList)DDListNPage).Text + "</b>  trong trang số <b>" + nRecCount + "</b> sản phẩm");
         }
     }
-    public void SAT(Object obj, string S1, string S2)
+    public void AddHtmlAttribute(Object obj, string S1, string S2)
     {
         ((HtmlControl)obj).Attributes.Add(S1, S2);
     }
 
-    public string LP2(String L, Int32 nPage, String Id_Stores, string Script_Name, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd)
+    public string BuildPagerSimple(String L, Int32 nPage, String Id_Stores, string Script_Name, Int16 MODE_RESULTS, Int32 nPageCount, Int32 nPageEnd)
     {
         String sText = "";
         Int32 i;
@@ -340,7 +340,7 @@ public class clsConnectKH3
         Int32 i;
         for (i = nStart; i <= nEnd; i++)
         {
-            sPathImages = cF.CP___(DT, i);
+            sPathImages = cF.NewEventImagePath(DT, i);
             sText += "<div class='box-float-left'>";
             sText += "<a href='?L=ChiTietTT&DMTT=@&DSTT=" + DT.Rows[i]["id"] + "'><img src='" + sPathImages + "' width=98 height=98 border=0 align='left' class='border-item' /></a>";
             sText += "<a href='?L=ChiTietTT&DMTT=@&DSTT=" + DT.Rows[i]["id"] + "'><b>" + DT.Rows[i]["Title"] + " </b><br/></a>";
@@ -350,7 +350,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public SqlDataAdapter SD1(SqlDataAdapter Cmd, int Id_Stores)
+    public SqlDataAdapter AddStoreParameter(SqlDataAdapter Cmd, int Id_Stores)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Stores", SqlDbType.Int, 4));
@@ -428,7 +428,7 @@ public class clsConnectKH3
         sText += "</ul>";
         return sText;
     }
-    public SqlDataAdapter SD2(SqlDataAdapter Cmd, int Id_Parents, int Id_Stores)
+    public SqlDataAdapter AddParentsAndStoreParameters(SqlDataAdapter Cmd, int Id_Parents, int Id_Stores)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Parents", SqlDbType.Int, 4));
@@ -437,7 +437,7 @@ public class clsConnectKH3
         Cmd.SelectCommand.Parameters["@Id_Stores"].Value = Id_Stores;
         return Cmd;
     }
-    public string DMSP(DataSet DS, int Id_Stores)
+    public string BuildCategoryList(DataSet DS, int Id_Stores)
     {
         string Id_Cates;
         string CatalogTitle;
@@ -452,7 +452,7 @@ public class clsConnectKH3
         sText += "</ul>";
         return sText;
     }
-    public string DR3(Int32 nStart, Int32 nEnd, DataTable DT, String Script_Name, int Id_Stores)
+    public string DisplayPromotionRecords(Int32 nStart, Int32 nEnd, DataTable DT, String Script_Name, int Id_Stores)
     {
         string sText = "";
         String sPrice = "";
@@ -476,7 +476,7 @@ public class clsConnectKH3
             {
                 sPrice = "N/A";
             }
-            sThumb = cF.CP___3(DT, i);
+            sThumb = cF.SalePromotionImagePath(DT, i);
             sText += "<div class='box-float-left'>";
             sText += "<a href='?L=ChiTietSP&DMSP=" + DT.Rows[i]["Id_Global"].ToString() + "&DSSP=" + DT.Rows[i]["id"].ToString() + "'><img src='" + sThumb + "' width=98 height=98 border=0 align=left class='border-item' /></a>";
             sText += "<a href='?L=ChiTietSP&DMSP=" + DT.Rows[i]["Id_Global"].ToString() + "&DSSP=" + DT.Rows[i]["id"].ToString() + "'><b>" + DT.Rows[i]["Name"].ToString() + "</b><br/></a>";
@@ -490,7 +490,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public string IF_(DataSet DS)
+    public string BuildContactInfo(DataSet DS)
     {
         string sText = "<ul>";
         if (DS.Tables[0].Rows[0]["VietName"].ToString().Length > 0 && !DS.Tables[0].Rows[0]["vietName"].ToString().Equals("N/A"))
@@ -556,7 +556,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public string EndIF_1(DataSet DS)
+    public string BuildRecruitList(DataSet DS)
     {
         string sText = "";
         Int32 i;
@@ -569,14 +569,14 @@ public class clsConnectKH3
         return sText;
     }
 
-    public SqlDataAdapter SD4(SqlDataAdapter Cmd, int Index)
+    public SqlDataAdapter AddIdParameter(SqlDataAdapter Cmd, int Index)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id", SqlDbType.Int, 4));
         Cmd.SelectCommand.Parameters["@Id"].Value = Index;
         return Cmd;
     }
-    public string TT(DataSet DS, int Id_Stores, int index)
+    public string BuildRelatedNews(DataSet DS, int Id_Stores, int index)
     {
         string sText = "<div class=box-float-left>";
         sText += "<span><b>Các tin đáng chú ý khác</b></span>";
@@ -594,9 +594,9 @@ public class clsConnectKH3
         return sText;
     }
 
-    public string TT1(DataSet DS)
+    public string BuildNewsDetail(DataSet DS)
     {
-        string sPathImages = cF.CP___1(DS, 0, "/TinTucSuKien/");
+        string sPathImages = cF.NewEventImagePathWithFilter(DS, 0, "/TinTucSuKien/");
         string sText = "<div class='news-image'><img src='" + sPathImages + "' width=178 height=190 align=left class='im-border' /></div>";
         sText += "<b>" + DS.Tables[0].Rows[0]["Title"] + "</b><br/>";
         sText += "<a class='date-update'>Cập nhật ngày : " + DS.Tables[0].Rows[0]["PostTime"] + "</a><br/>";
@@ -605,7 +605,7 @@ public class clsConnectKH3
         return sText;
     }
 
-    public string V4(Int32 Index, String sPath)
+    public string BuildImageThumbnails(Int32 Index, String sPath)
     {
         SqlDataAdapter Cmd;
         DataSet DS = new DataSet();
@@ -657,7 +657,7 @@ public class clsConnectKH3
         return sText;
     }
 
-    public string V5(Int32 Index)
+    public string GetFirstImageUrl(Int32 Index)
     {
         SqlDataAdapter Cmd;
         DataSet DS = new DataSet();
@@ -732,7 +732,7 @@ public class clsConnectKH3
             return 0;
         }
     }
-    public String NC(String[] Temp, string sTitle, int i)
+    public String BuildSearchCondition(String[] Temp, string sTitle, int i)
     {
         string sText = "";
         if (Temp[i].Length > 0)
@@ -767,7 +767,7 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public String NC_(String strText, String[] Temp, int i, string sTitle)
+    public String BuildSearchRemainder(String strText, String[] Temp, int i, string sTitle)
     {
         String sText = "";
         int j;
@@ -782,14 +782,14 @@ public class clsConnectKH3
         }
         return sText;
     }
-    public SqlDataAdapter SD5(SqlDataAdapter Cmd, int ID_Store)
+    public SqlDataAdapter AddStoreIdParameter(SqlDataAdapter Cmd, int ID_Store)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Stores", SqlDbType.Int, 4));
         Cmd.SelectCommand.Parameters["@Id_Stores"].Value = ID_Store;
         return Cmd;
     }
-    public SqlDataAdapter SD6(SqlDataAdapter Cmd, int Id_Parents, int Id_Stores)
+    public SqlDataAdapter AddParentsAndStoreIdParameters(SqlDataAdapter Cmd, int Id_Parents, int Id_Stores)
     {
         Cmd.SelectCommand.CommandType = CommandType.StoredProcedure;
         Cmd.SelectCommand.Parameters.Add(new SqlParameter("@Id_Parents", SqlDbType.Int, 4));

@@ -15,7 +15,7 @@ public class clsFindKH3
     public clsFindKH3()
     {
     }   
-    public string FT(string sTitle, string strText)
+    public string BuildTitleFilter(string sTitle, string strText)
     {
         clsConnectKH3 con = new clsConnectKH3();
     
@@ -34,9 +34,9 @@ public class clsFindKH3
         {
             for (i = 0; i <= strlive.Length - 1; i++)
             {
-                SQLstr += con.NC(strlive, sTitle, i);
+                SQLstr += con.BuildSearchCondition(strlive, sTitle, i);
             }
-            SQLstr += con.NC_(strText, strlive, i, sTitle);
+            SQLstr += con.BuildSearchRemainder(strText, strlive, i, sTitle);
 
         }
         else
@@ -46,7 +46,7 @@ public class clsFindKH3
        
         return SQLstr;
     }
-    public string FN(string sTitle, string strText)
+    public string BuildNameFilter(string sTitle, string strText)
     {    
         string[] strlive = null;
         string SQLstr;
@@ -63,10 +63,10 @@ public class clsFindKH3
             {
                 if (strlive[i].Length > 0)
                 {
-                    SQLstr += c1.CN(strlive, sTitle, i);
+                    SQLstr += c1.BuildConditionClause(strlive, sTitle, i);
                 }
             }
-            SQLstr += c1.CN_(strText, strlive, sTitle, i);
+            SQLstr += c1.BuildConditionRemainder(strText, strlive, sTitle, i);
         }
         else
         {
@@ -76,7 +76,7 @@ public class clsFindKH3
         return SQLstr;
     }
 
-    public string S1_(DataSet DS, int Id_Supplier)
+    public string BuildImageCells(DataSet DS, int Id_Supplier)
     {
         int i;
         string linkthuaa;
@@ -105,7 +105,7 @@ public class clsFindKH3
         return textall;
     }
 
-    public string CP(DataSet DS,int i)
+    public string ProductImagePath(DataSet DS,int i)
     {
  
         if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -118,7 +118,7 @@ public class clsFindKH3
         }
        
     }
-    public string CP_(DataSet DS, int i)
+    public string HomeImagePath(DataSet DS, int i)
     {
 
         if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -132,7 +132,7 @@ public class clsFindKH3
 
     }
 
-    public string CP__(DataTable DT, int i)
+    public string ProductImagePathFromTable(DataTable DT, int i)
     {
 
         if (DT.Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -145,7 +145,7 @@ public class clsFindKH3
         }
 
     }
-    public string CP1(DataSet DS, int i)
+    public string ImagePathById(DataSet DS, int i)
     {
 
         if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -159,7 +159,7 @@ public class clsFindKH3
     }
 
 
-    public string CP___(DataTable DT, int i)
+    public string NewEventImagePath(DataTable DT, int i)
     {
 
         if (DT.Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -173,7 +173,7 @@ public class clsFindKH3
 
     }
 
-    public string CP___1(DataSet DS, int i,string sF)
+    public string NewEventImagePathWithFilter(DataSet DS, int i,string sF)
     {
 
         if (DS.Tables[0].Rows[i]["Image"].ToString().ToUpper() == "N/A")
@@ -187,7 +187,7 @@ public class clsFindKH3
 
     }
 
-    public string CP___3(DataTable DT, int i)
+    public string SalePromotionImagePath(DataTable DT, int i)
     {
 
         if (DT.Rows[i]["ImageSalePromotion"].ToString().ToUpper() == "N/A")
