@@ -22,7 +22,7 @@ Partial Class KH_Control_CtrlBanggia
         tbDangNhap.Visible = False
         If Id_Stores = 2 Then
             gioithieuCTy.InnerHtml = "DOWNLOAD"
-        ElseIf Request.QueryString("lng") = 2 Or iLanguage = 4 Then
+        ElseIf Request.QueryString("lng") = "2" Or iLanguage = 4 Then
             gioithieuCTy.InnerHtml = "介紹"
         End If
     End Sub
@@ -33,7 +33,7 @@ Partial Class KH_Control_CtrlBanggia
             Dim gt As String = ""
             For Each dr As DataRow In ds.Tables(0).Rows
                 gt += "<DIV class=download-item>"
-                gt &= "<a href='upload/" & dr("file") & "'>" & dr("title") & "</a>"
+                gt &= "<a href='upload/" & HttpUtility.HtmlEncode(dr("file").ToString()) & "'>" & HttpUtility.HtmlEncode(dr("title").ToString()) & "</a>"
                 gt += "</DIV>"
                 gt += "<DIV style='CLEAR: both'></DIV>"
             Next
