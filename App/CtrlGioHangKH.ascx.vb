@@ -105,7 +105,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
 
             End If
         Catch ex As Exception
-
+            Alert.InnerHtml = "<script language='javascript'>alert('Không thể thêm sản phẩm vào giỏ hàng!');</script>"
         End Try
     End Sub
     Sub CreateData(ByVal objGrid As GridView, ByVal sTen As String, ByVal iSolg As Integer, ByVal dDonGia As Double, ByVal sDVT As String, ByVal sUnitPrice As String, ByVal sUrl As String)
@@ -244,7 +244,7 @@ Partial Public Class store_solredex1_CtrlGioHangKH
         Try
             Dim table As DataTable = CType(Session("table"), DataTable)
             Dim row As DataRow
-            Dim itong As Integer = 0
+            Dim itong As Double = 0
             Dim sFormatMoney As String = "", sPrice As Object
             For Each row In table.Rows
                 itong += row("ThanhTienNum")
