@@ -142,7 +142,7 @@ Partial Class store_solredex1_CtrlMuaHangKH
                 Unit = dr("DonGiaKT")
                 ' Unit is a space plus the upper-cased last three characters of DonGiaKT, so
                 ' "150,000 vnd" gives " VND". A value shorter than three characters throws, and
-                ' the catch silently ends the loop, leaving the remaining lines unsaved and the
+                ' the error is passed on to the caller, leaving the remaining lines unsaved and the
                 ' mail table unfinished.
                 Unit = " " & Unit.Substring(Unit.Length - 3, 3)
                 TotalMoney = SetPrice(dr("ThanhTienNum"), Unit.ToUpper)
@@ -158,6 +158,7 @@ Partial Class store_solredex1_CtrlMuaHangKH
             Next
             sShoppingCard &= "</table>"
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -169,6 +170,7 @@ Partial Class store_solredex1_CtrlMuaHangKH
     Function SetPrice(ByVal sPrice As Object, ByVal sUnitPrice As String) As String
         Dim strPrice As String
         Dim Str As String
+        sUnitPrice = sUnitPrice.Trim()
         If sUnitPrice = "VND" Then
             strPrice = String.Format("{0:###,###,###}", sPrice)
         Else
@@ -241,7 +243,7 @@ Partial Class store_solredex1_CtrlMuaHangKH
     Sub SetData(ByVal Id_contact As Integer, ByVal sName As String, ByVal iCount As Integer, ByVal TotalMoney As String)
 
         Try
-            ' Any error is swallowed, so a line that fails to save is not reported.
+            ' Any error is passed on to the caller.
             Dim cmd As New SqlCommand("dvt_AddShoppingCard", New Connector().conn)
             cmd.CommandType = CommandType.StoredProcedure
             Dim param As New SqlParameter("@Id_contact", SqlDbType.Int)
@@ -263,11 +265,14 @@ Partial Class store_solredex1_CtrlMuaHangKH
             cmd.Parameters.Add(param)
 
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -322,8 +327,11 @@ Partial Class store_solredex1_CtrlMuaHangKH
             cmd.Parameters.Add(param)
 
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
             Return 2
 
         Catch ex As Exception
