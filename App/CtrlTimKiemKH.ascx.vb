@@ -282,7 +282,7 @@ Public Class store_solredex1_CtrlTimKiemKH
                 HT.InnerHtml = Me.HT.InnerHtml.Replace("trong trang số", "in total")
                 HT.InnerHtml = Me.HT.InnerHtml.Replace("sản phẩm", "products")
                 Me.NP.InnerHtml = Me.NP.InnerHtml.Replace("Trang", "Page")
-                If Me.DSSP.InnerHtml.IndexOf("?lng=2") <= 0 Then Me.DSSP.InnerHtml = Me.DSSP.InnerHtml.Replace("?", "?lng=2&")
+                If Me.DSSP.InnerHtml.IndexOf("?lng=2") <= 0 Then Me.DSSP.InnerHtml = Me.DSSP.InnerHtml.Replace("href='?", "href='?lng=2&")
                 Me.DSSP.InnerHtml = Me.DSSP.InnerHtml.Replace("Cập nhật:", "Update:")
                 Me.DSSP.InnerHtml = Me.DSSP.InnerHtml.Replace("Chi tiết...", "Detail...")
                 Me.DSSP.InnerHtml = Me.DSSP.InnerHtml.Replace("Đơn giá", "Price")
@@ -335,7 +335,8 @@ Public Class store_solredex1_CtrlTimKiemKH
             End If
         Catch Exp As Exception
             TC = 0
-            Row2.InnerHtml = "<B>#_Xin lỗi ! Hệ thống không tìm thấy sản phẩm/dịch vụ với từ khóa <FONT color=#ff7f00>" & Server.HtmlEncode(Session("Search")) & "</FONT></B>"
+            Row2.InnerHtml = "<B>Xin lỗi ! Hệ thống đang gặp lỗi khi tìm kiếm, vui lòng thử lại sau.</B>"
+            Row2.Visible = True
             Row1.Visible = False
         End Try
     End Function
@@ -429,7 +430,7 @@ Public Class store_solredex1_CtrlTimKiemKH
             strContentName &= "<div class='item-e-store-list'>"
             strContentName &= "<table width='100%'><tr>"
             strContentName &= "<td width=100 height=100 class='imaborder'>"
-            strImages = Id_Stores & "/sanpham/" & DT.Rows(i).Item("image").ToString
+            If DT.Rows(i).Item("image").ToString.ToUpper <> "N/A" Then strImages = Id_Stores & "/sanpham/" & DT.Rows(i).Item("image").ToString
             If strImages.LastIndexOf(".") > 0 Then
                 imagelink = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(i).Item("id").ToString))
                 If imagelink.LastIndexOf(".") > 0 Then
@@ -450,7 +451,7 @@ Public Class store_solredex1_CtrlTimKiemKH
             strContentName &= "<a href='?L=ChiTietSP&DMSP=" & DT.Rows(i).Item("id_global").ToString & _
             "&DSSP=" & DT.Rows(i).Item("id").ToString & _
             "'>"
-            strContentName &= DT.Rows(i).Item("Name").ToString
+            strContentName &= Server.HtmlEncode(DT.Rows(i).Item("Name").ToString)
             strContentName &= "</a>"
             strContentName &= "</span><br />"
             strPrice = FnKH3.SetPrice(DT.Rows(i).Item("NewPrice"), DT.Rows(i).Item("UnitPrice").ToString)
