@@ -83,8 +83,9 @@ Partial Class jallevio_Control_ctrlDSSPMenu
         Else
             Id_Global = CInt(Request("DMSP"))
         End If
-        If Request("N") <> "" Then
-            NumPage = CInt(Request("N"))
+        Dim nQuery As Short
+        If Short.TryParse(Request("N"), nQuery) Then
+            NumPage = nQuery
         ElseIf iRows > 0 Then
             NumPage = iRows
         ElseIf IsNumeric(DDListNPage.SelectedItem.Text) Then
@@ -191,7 +192,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
                 Exit Function
             End If
         Else
-            page_number = Convert.ToInt32(Request.QueryString("Page"))
+            Integer.TryParse(Request.QueryString("Page"), page_number)
             If NumPage = 1 Then
                 DDListNPage.SelectedIndex = 0
             ElseIf NumPage = 2 Then
@@ -229,8 +230,8 @@ Partial Class jallevio_Control_ctrlDSSPMenu
                 Dim count As Integer = k
                 Div4.InnerHtml = ""
                 Dim HTML As String = ""
-                Dim i As Integer, j As Integer = 0
-                Dim nEnd As Integer = page_size - 1
+                Dim i As Integer = (page_number - 1) * RECORDS_PER_PAGE, j As Integer = 0
+                Dim nEnd As Integer = Math.Min(i + RECORDS_PER_PAGE - 1, page_size - 1)
                 HTML = DisplayRecord4(i, nEnd, dt, Script_Name, Id_Stores)
                 HTML = HTML.Replace(vbCr, "<br>")
                 If sGiaThamKhao <> "" Then
@@ -259,7 +260,9 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             HT.InnerHtml = HT.InnerHtml.Replace("sản phẩm", sMucTin)
         End If
 
-        If CDbl(Request.QueryString("lng")) = 1 Or iStyleLanguage = 2 Then
+        Dim dLng As Double = 0
+        Double.TryParse(Request.QueryString("lng"), dLng)
+        If dLng = 1 Or iStyleLanguage = 2 Then
             If sSanPham <> "" Then
                 aSP.InnerHtml = aSP.InnerHtml.Replace(sSanPham, sSanPham1)
             Else
@@ -290,7 +293,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             'Div4 Next
             Div4.InnerHtml = Div4.InnerHtml.Replace("Trang ", "Page ")
             Div4.InnerHtml = Div4.InnerHtml.Replace("?", "?lng=1&") 'Trang-Mua hàng-Link
-        ElseIf CDbl(Request.QueryString("lng")) = 2 Or iStyleLanguage = 5 Then
+        ElseIf dLng = 2 Or iStyleLanguage = 5 Then
             If sSanPham <> "" Then
                 aSP.InnerHtml = aSP.InnerHtml.Replace(sSanPham, sSanPham2)
             Else
@@ -561,7 +564,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             Return content
         Catch ex As Exception
             cConn.Conn.Close()
-            Return "Error"
+            Throw
         End Try
     End Function
     Public Function V2(ByVal Index As Integer) As String

@@ -82,12 +82,16 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub CategoryOverviewShowsSubcategoriesWithAPicture()
-        Dim top = Category(1, 0, Unique("top")), title = Unique("sub")
+        Dim top = Category(1, 0, Unique("top")), title = Unique("sub"), second = Unique("sub")
         Dim child = Category(1, top, title)
         Product(child, Unique("p"), image:=title & ".jpg")
+        Product(Category(1, top, second), Unique("p"))
         Dim page = Text(GetPage(NewBrowser(), "Index.aspx?L=DM&DMSP=" & top))
         Assert.Contains("<a onMouseOver=""Tip('" & title & "')"" href='?L=DMSP&DMSP=" & child & "'>" & title & "</a>", page)
         Assert.Contains("<img alt='' src='1/sanpham/" & title & ".jpg' />", page)
+        page = Text(GetPage(NewBrowser(), "Index.aspx?L=DM&DMSP=" & top & "&N=1&Page=2"))
+        Assert.Contains("<a onMouseOver=""Tip('" & second & "')""", page)
+        Assert.DoesNotContain("<a onMouseOver=""Tip('" & title & "')""", page)
     End Sub
 
     <Fact>
