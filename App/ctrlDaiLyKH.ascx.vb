@@ -45,7 +45,7 @@ Partial Class store_solredex1_ctrlDaiLyKH
                     str &= "</ul>"
                 Else
                     str &= "<ul>"
-                    str &= "<li><a>" & dr("content") & "</a></li>"
+                    str &= "<li><a>" & HttpUtility.HtmlEncode(dr("title").ToString) & "</a></li>"
                     str &= "</ul>"
                 End If
             Next

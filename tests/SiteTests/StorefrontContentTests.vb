@@ -32,11 +32,13 @@ Public Class StorefrontContentTests
 
     <Fact>
     Public Sub AgentsListsEveryAgentWithItsFoldedText()
-        Dim agent = Unique("DL")
+        Dim agent = Unique("DL"), plain = Unique("DL")
         Insert("insert into tblOthers (id_store, title, content, status) values (1, @p0, @p1, 5)", "tblOthers", agent & " & co", "<i>" & agent & "</i>")
+        Insert("insert into tblOthers (id_store, title, content, status) values (1, @p0, '', 5)", "tblOthers", plain)
         Dim page = Text(GetPage(NewBrowser(), "Index.aspx?L=DL"))
         Assert.Contains(">" & agent & " &amp; co</a>", page)
         Assert.Matches("id='help\d+' style='DISPLAY: none'><li><i>" & agent & "</i>", page)
+        Assert.Contains("<li><a>" & plain & "</a></li>", page)
     End Sub
 
     <Fact>
