@@ -41,7 +41,7 @@ Partial Class KH_Control_CtrlGiaiphap
                 GioiThieu.InnerHtml = ""
             End If
         Catch ex As Exception
-            GioiThieu.InnerHtml = "Hiển thị thông tin không hoàn tất.<br>" & ex.Message & "<br>" & strSQL
+            GioiThieu.InnerHtml = "Hiển thị thông tin không hoàn tất.<br>"
         End Try
     End Sub
 

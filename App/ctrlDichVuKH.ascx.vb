@@ -48,8 +48,8 @@ Partial Class store_solredex1_ctrlDichVuKH
                 DichVu.InnerHtml = ""
             End If
         Catch ex As SqlException
-            ' The exception message is appended to the shown text.
-            DichVu.InnerHtml = "Hiển thị thông tin Dịch Vụ không hoàn tất.<br>" & ex.Message
+            ' Only a general notice is shown; the exception details are not written to the page.
+            DichVu.InnerHtml = "Hiển thị thông tin Dịch Vụ không hoàn tất.<br>"
         End Try
     End Sub
     ''' <summary>

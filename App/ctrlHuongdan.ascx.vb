@@ -30,9 +30,8 @@ Public Class KH_Control_CtrlHuongdan
                 DaiLy.InnerHtml = ""
             End If
         Catch ex As Exception
-            ' On failure the section shows this notice and the error message in place of the
-            ' content.
-            DaiLy.InnerHtml = "Hiển thị thông tin các Đại Lý không hoàn tất.<br>" & ex.Message
+            ' On failure the section shows this notice in place of the content.
+            DaiLy.InnerHtml = "Hiển thị thông tin các Đại Lý không hoàn tất.<br>"
         End Try
     End Sub
     Function EndIF_(ByVal DS As DataSet) As String

@@ -59,7 +59,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
             End If
 
         Catch ex As Exception
-            Info.InnerHtml = "Hiển thị chi tiết Tin Tức không hoàn tất.<br>" & ex.Message
+            Info.InnerHtml = "Hiển thị chi tiết Tin Tức không hoàn tất.<br>"
         End Try
     End Sub
 

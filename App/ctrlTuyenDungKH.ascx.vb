@@ -66,7 +66,7 @@ Public Class store_solredex1_ctrlTuyenDungKH
                 TuyenDung.InnerHtml = ""
             End If
         Catch ex As SqlException
-            TuyenDung.InnerHtml = "Hiển thị thông tin các Tuyển Dụng không hoàn tất.<br>" & ex.Message
+            TuyenDung.InnerHtml = "Hiển thị thông tin các Tuyển Dụng không hoàn tất.<br>"
         End Try
     End Sub
     Sub GetDataXML(ByVal Index As Integer)
