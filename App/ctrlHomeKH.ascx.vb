@@ -136,7 +136,7 @@ Partial Class store_solredex1_ctrlHomeKH
             End If
             Return strout
         Catch ex As Exception
-            Return "Loi Load San Pham."
+            Return "Error"
         End Try
     End Function
     Function SP1(ByVal Status As Integer, ByVal sTitle As String, ByVal Id_Stores As Integer, ByVal Conn As SqlConnection) As String
@@ -286,7 +286,7 @@ Partial Class store_solredex1_ctrlHomeKH
 
         If Id_Stores = 2 Then
             If (SanPham.InnerHtml.IndexOf("?lng=2") <= 0) Then
-                SanPham.InnerHtml = SanPham.InnerHtml.Replace("?", "?lng=2&")
+                SanPham.InnerHtml = SanPham.InnerHtml.Replace("href='?", "href='?lng=2&")
             End If
 
             SanPham.InnerHtml = SanPham.InnerHtml.Replace("Đặt hàng</A></SPAN>", "Order</A></SPAN>")

@@ -65,7 +65,8 @@ Public Class StorefrontShopTests
 
     <Fact>
     Public Sub StoreSwitchLastsForTheSessionAndIdsMustBeNumbers()
-        Dim english = Unique("en"), vietnamese = Unique("vi")
+        ' The English store adds lng=2 to its links, not to a question mark in a product's name.
+        Dim english = Unique("en") & "? 4K", vietnamese = Unique("vi")
         Product(Category(2, 0, Unique("cat")), english, status:=1)
         Product(Category(1, 0, Unique("cat")), vietnamese, status:=1)
         Dim browser = NewBrowser()
