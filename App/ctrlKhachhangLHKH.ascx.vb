@@ -151,9 +151,11 @@ Public Class store_solredex1_ctrlKhachhangLHKH
                 Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Địa chỉ", "Address")
                 ' The number of non-breaking spaces differs per label, so the label widths here
                 ' depend on these exact counts.
-                Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Điện thoại :", "Phone:&nbsp;&nbsp;&nbsp;&nbsp;")
-                Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Fax :", "Fax :&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;")
-                Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Email :", "Email :&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;")
+                If Not IsPostBack Then
+                    Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Điện thoại :", "Phone:&nbsp;&nbsp;&nbsp;&nbsp;")
+                    Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Fax :", "Fax :&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;")
+                    Me.Info.InnerHtml = Me.Info.InnerHtml.Replace("Email :", "Email :&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;")
+                End If
             End If
         End If
     End Sub
@@ -279,9 +281,8 @@ Public Class store_solredex1_ctrlKhachhangLHKH
             myda.Fill(myds)
             Dim strContent As String = ""
             If myds.Tables(0).Rows.Count > 0 Then
-                ' A null content column makes CStr throw InvalidCastException. Only SqlException
-                ' is caught below, so that exception leaves this method.
-                strContent = CStr(myds.Tables(0).Rows(0).Item("content"))
+                ' A null content column gives an empty string.
+                strContent = myds.Tables(0).Rows(0).Item("content").ToString()
                 Info.InnerHtml = strContent
                 InfoTitle.Visible = True
                 Info.Visible = True
