@@ -31,7 +31,8 @@ Partial Class store_solredex1_ctrlKhuyenMaiKH
         Dim DT As DataTable
 
 
-        Dim iCurrPage As Integer = Convert.ToInt32(Request.QueryString("Page"))
+        Dim iCurrPage As Integer
+        Integer.TryParse(Request.QueryString("Page"), iCurrPage)
         Dim Rows As Integer
         Try
             ' Promotion text is kept in tblothers as the row with status 2 for the current store.
