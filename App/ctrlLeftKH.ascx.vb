@@ -265,6 +265,8 @@ Partial Class Control_ctrlLeftKH
             AddIPonline = 1
         Catch ex As SqlClient.SqlException
             AddIPonline = 2
+        Finally
+            If Conn.State <> ConnectionState.Closed Then Conn.Close()
         End Try
     End Function
 
@@ -292,6 +294,8 @@ Partial Class Control_ctrlLeftKH
             EditIPonline = 1
         Catch ex As SqlClient.SqlException
             EditIPonline = 0
+        Finally
+            If Conn.State <> ConnectionState.Closed Then Conn.Close()
         End Try
     End Function
 
@@ -324,7 +328,7 @@ Partial Class Control_ctrlLeftKH
             ' The counter is read from the first row returned by tblstores.
             Dim counter As Integer = ds.Tables(0).Rows(0)("counter") + 1
             Dim intReturn As Boolean = New Connector().ExecuteQuery("update tblstores set counter=" & counter, Nothing, False)
-            iCounter.InnerHtml = "Tổng số lượt: " & counter + 1
+            iCounter.InnerHtml = "Tổng số lượt: " & counter
         Catch ex As Exception
             iCounter.InnerHtml = "Error"
         End Try
