@@ -131,7 +131,7 @@ Partial Class store_solredex1_ctrlLienHeKH
 
             Dim str As String = ""
             If ds.Tables.Item(0).Rows.Count > 0 Then
-                str = ds.Tables.Item(0).Rows.Item(0).Item("content")
+                str = ds.Tables.Item(0).Rows.Item(0).Item("content").ToString
                 Info.InnerHtml = str
                 InfoTitle.Visible = True
                 Info.Visible = True
@@ -241,7 +241,7 @@ Partial Class store_solredex1_ctrlLienHeKH
             Else
                 Comm = cConn.SetValueN(Comm, "N/A", "Cellphone", 50)
             End If
-            If sF.Length > 0 Then
+            If sF.Length > 0 OrElse txtMail.Text.Length > 0 Then
                 Comm = cConn.SetValueN(Comm, sF & "<br /><b>Mail : </b>" & txtMail.Text, "Fax", 50)
             Else
                 Comm = cConn.SetValueN(Comm, "N/A", "Fax", 50)
@@ -258,6 +258,10 @@ Partial Class store_solredex1_ctrlLienHeKH
             Return 2
         Catch ex As SqlException
             Return (0)
+        Finally
+            If Comm IsNot Nothing AndAlso Comm.Connection IsNot Nothing Then
+                Comm.Connection.Close()
+            End If
         End Try
     End Function
 
