@@ -15,6 +15,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Id_Stores = Session("index")
+        GetDataXML(Id_Stores)
         If IsNumeric(Request.QueryString("DSTT")) Then
             Index = Request.QueryString("DSTT")
         Else
@@ -27,7 +28,7 @@ Partial Class store_solredex1_ctrlTinTuc1KH
             CTMT.InnerHtml = "DETAIL"
             Info.InnerHtml = Info.InnerHtml.Replace("<a class='date-update'>Cập nhật ngày :", "<a class='date-update'>Update :")
             Info.InnerHtml = Info.InnerHtml.Replace("<span><b>Các tin đáng chú ý khác</b></span>", "<span><b>Other News</b></span>")
-            If Not (Info.InnerHtml.IndexOf("?lng=2") > 0) Then Info.InnerHtml = Info.InnerHtml.Replace("?", "?lng=2&")
+            If Not (Info.InnerHtml.IndexOf("?lng=2") > 0) Then Info.InnerHtml = Info.InnerHtml.Replace("href='?", "href='?lng=2&")
 
         ElseIf Request.QueryString("lng") = 2 Or iLanguage = 5 Then
             CTMT.InnerHtml = "詳細"
