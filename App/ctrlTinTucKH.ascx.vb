@@ -36,10 +36,10 @@ Partial Class store_solredex1_ctrlTinTucKH
             ' Takes effect only where the list HTML contains exactly this Vietnamese markup.
             TinTuc.InnerHtml = TinTuc.InnerHtml.Replace("<a class='date-update'>Cập nhật ngày :", "<a class='date-update'>Update :")
             TinTuc.InnerHtml = TinTuc.InnerHtml.Replace(">xem chi tiết</a>", ">detail...</a>")
-            ' Adds lng=2 to every query string in the list unless the HTML already contains
+            ' Adds lng=2 to the query string of every link in the list unless the HTML already contains
             ' "?lng=2", so the English version's links keep the language.
             If (TinTuc.InnerHtml.IndexOf("?lng=2") <= 0) Then
-                TinTuc.InnerHtml = TinTuc.InnerHtml.Replace("?", "?lng=2&")
+                TinTuc.InnerHtml = TinTuc.InnerHtml.Replace("href='?", "href='?lng=2&")
             End If
 
         ElseIf (Id_Stores = 3) Then
@@ -68,7 +68,8 @@ Partial Class store_solredex1_ctrlTinTucKH
     End Sub
 
     Private Function LoadKM2() As Integer
-        Dim n As Integer = Convert.ToInt32(Request.QueryString("Page"))
+        Dim n As Integer = 0
+        Integer.TryParse(Request.QueryString("Page"), n)
         Dim ds As DataSet
         Dim dt As DataTable
         Dim iCount As Integer
