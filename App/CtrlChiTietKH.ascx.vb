@@ -159,11 +159,11 @@ Partial Class store_solredex1_CtrlChiTietKH
             idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("Đơn giá", "Price")
             idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("Đặt hàng", "Order")
             idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("Chi tiết...", "detail...")
-            ' Every "?" in the markup gets "lng=2&" after it, e.g. "?L=ChiTietSP&DMSP=5" becomes
+            ' Every link's "?" in the markup gets "lng=2&" after it, e.g. "?L=ChiTietSP&DMSP=5" becomes
             ' "?lng=2&L=ChiTietSP&DMSP=5". The check keeps a second pass from inserting it twice.
             If idSPCD.InnerHtml.IndexOf("?lng=2") <= 0 Then
-                idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("?", "?lng=2&")
-                Info.InnerHtml = Info.InnerHtml.Replace("?", "?lng=2&")
+                idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("href='?", "href='?lng=2&")
+                Info.InnerHtml = Info.InnerHtml.Replace("href='?", "href='?lng=2&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?lng=2&")
             End If
 
             tdName.InnerHtml = "Name (*):"
@@ -211,9 +211,9 @@ Partial Class store_solredex1_CtrlChiTietKH
             Info.InnerHtml = Info.InnerHtml.Replace("Giá cũ", "Old Price")
             Info.InnerHtml = Info.InnerHtml.Replace("Xem ảnh gốc", "全尺寸")
 
-            Info.InnerHtml = Info.InnerHtml.Replace("?", "?lng=1&")
+            Info.InnerHtml = Info.InnerHtml.Replace("href='?", "href='?lng=1&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?lng=1&")
             ' Similar-list links carry lng=2, which AlertMessage reads as Chinese.
-            idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("?", "?lng=2&")
+            idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("href='?", "href='?lng=2&")
             idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("Giá tham khảo", "參考價格")
             idSPCD.InnerHtml = idSPCD.InnerHtml.Replace("ngày", "白天")
 
@@ -591,9 +591,9 @@ Partial Class store_solredex1_CtrlChiTietKH
                 ' For example, "15.00 USD" becomes "15 USD".
                 str = str.Replace(".00 USD", " USD")
                 If ilistimgbig > 0 Then
-                    ' Every "?" gains the big-picture and paging values. Page=2 and no N turn
+                    ' Every link's "?" gains the big-picture and paging values. Page=2 and no N turn
                     ' "?L=ChiTietSP&..." into "?pic=big&page=2&N=&L=ChiTietSP&...".
-                    str = str.Replace("?", "?pic=big&page=" & HttpUtility.UrlEncode(Request.QueryString("Page")) & "&N=" & HttpUtility.UrlEncode(Request.QueryString("N")) & "&")
+                    str = str.Replace("href='?", "href='?pic=big&page=" & HttpUtility.UrlEncode(Request.QueryString("Page")) & "&N=" & HttpUtility.UrlEncode(Request.QueryString("N")) & "&")
                 End If
 
                 idSPCD.InnerHtml = str

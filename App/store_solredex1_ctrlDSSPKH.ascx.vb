@@ -202,7 +202,7 @@ Partial Class store_solredex1_ctrlDSSPKH
                 Exit Function
             End If
         Else
-            iPage = Convert.ToInt32(Request.QueryString("Page")) ' so trang can hien thi
+            Integer.TryParse(Request.QueryString("Page"), iPage) ' so trang can hien thi
             If NumPage = 1 Then
                 DDListNPage.SelectedIndex = 0
             ElseIf NumPage = 2 Then
@@ -324,7 +324,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("<b>Xem chi tiết</b>", "<b>Detail...</b>")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("<b>Mua hàng</b>", "<b>Buy</b>")
 
-            DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?lng=2&")
+            DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?lng=2&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?lng=2&")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("Nhấp vào để xem chi tiết.", "Click to see detail.")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("Nhấp vào để xem ảnh góc.", "Click to see full size.")
 
@@ -354,7 +354,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("<b>Xem chi tiết</b>", "<b>細節...</b>")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("<b>Mua hàng</b>", "<b>購買</b>")
 
-            DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?lng=3&")
+            DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?lng=3&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?lng=3&")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("Nhấp vào để xem chi tiết.", "點擊查看詳細.")
             DSSP.InnerHtml = DSSP.InnerHtml.Replace("Nhấp vào để xem ảnh góc.", "點擊查看全尺寸.")
 
@@ -369,17 +369,17 @@ Partial Class store_solredex1_ctrlDSSPKH
         End If
         If ilistimgbig > 0 Then
             If IsNumeric(Request.QueryString("Page")) Then
-                DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?Page=" & Request.QueryString("Page") & "&")
+                DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?Page=" & Request.QueryString("Page") & "&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?Page=" & Request.QueryString("Page") & "&")
             Else
-                DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?Page=1&")
+                DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?Page=1&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?Page=1&")
             End If
             If IsNumeric(Request.QueryString("N")) Then
-                DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?N=" & Request.QueryString("N") & "&")
+                DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?N=" & Request.QueryString("N") & "&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?N=" & Request.QueryString("N") & "&")
             Else
                 If IsNumeric(DDListNPage.SelectedItem.Text) Then
-                    DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?N=" & DDListNPage.SelectedItem.Text & "&")
+                    DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?N=" & DDListNPage.SelectedItem.Text & "&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?N=" & DDListNPage.SelectedItem.Text & "&")
                 Else
-                    DSSP.InnerHtml = DSSP.InnerHtml.Replace("?", "?N=5&")
+                    DSSP.InnerHtml = DSSP.InnerHtml.Replace("href='?", "href='?N=5&").Replace("ZoomPic.aspx?", "ZoomPic.aspx?N=5&")
                 End If
             End If
 
