@@ -358,6 +358,7 @@ Partial Class Control_ctrlLeftKH
             myCommand.Connection.Close()
             Return 1
         Catch ex As SqlException
+            Conn.Close()
             Return 2
         End Try
     End Function
@@ -393,6 +394,7 @@ Partial Class Control_ctrlLeftKH
             myCommand.Connection.Close()
             Return 1
         Catch ex As SqlException
+            Conn.Close()
             Return 0
         End Try
     End Function
@@ -424,6 +426,7 @@ Partial Class Control_ctrlLeftKH
             myCommand.Connection.Close()
             Return 1
         Catch ex As SqlException
+            Conn.Close()
             Return 0
         End Try
     End Function
@@ -439,11 +442,11 @@ Partial Class Control_ctrlLeftKH
             ' empty table or a null counter throws, and the counter shows "Error".
             id_so = ds1.Tables(0).Rows(0).Item("counter") + 1
             Dim my_conn1 As New Connector
-            ' The update has no WHERE clause, so every row of tblstores gets the new value.
-            Dim bl As Boolean = my_conn1.ExecuteQuery("update tblstores set counter=" & id_so, Nothing, False)
-            ' The shown total is one above the stored value. For example, a stored 100 is saved as
-            ' 101 and shown as 102.
-            iCounter.InnerHtml = "Tổng số lượt: " & CInt(id_so + 1)
+            ' The update has no WHERE clause, so every row of tblstores has its counter incremented.
+            Dim bl As Boolean = my_conn1.ExecuteQuery("update tblstores set counter=counter+1", Nothing, False)
+            ' The shown total is the value just stored. For example, a stored 100 is saved and shown
+            ' as 101.
+            iCounter.InnerHtml = "Tổng số lượt: " & id_so
 
         Catch ex As Exception
             iCounter.InnerHtml = "Error"
@@ -488,6 +491,7 @@ Partial Class Control_ctrlLeftKH
             Dim bl As Boolean
             Dim strSQL As String
 
+            If selLinkWeb.Items.Count > 0 Then Exit Sub
             strSQL = "select * from tbllink where id_store=" & ID_Stores
             Dim my_conn As New Connector
             ds = my_conn.getDataDS(strSQL, Nothing, False)
@@ -596,7 +600,7 @@ Partial Class Control_ctrlLeftKH
                 DMSP.InnerHtml = "列表產品展示"
             End If
 
-            If sSP2 <> "" Then
+            If sSP2 <> "" AndAlso sSP <> "" Then
                 SP.InnerHtml = SP.InnerHtml.Replace(sSP, sSP2)
             Else
                 SP.InnerHtml = SP.InnerHtml.Replace("Sản phẩm", "產品")
