@@ -103,10 +103,10 @@ Public Class KH_Admin
         ClientScript.RegisterClientScriptInclude("shop", "control/shop.js")
         Dim updateSQL As Boolean = False
 
-        ' CDbl runs here before CheckId, so a non-numeric lng raises an exception at this point.
+        ' A non-numeric lng is skipped here and reported later by CheckId.
         ' Only 2 and 3 are kept, and any other number, such as 7 or 1.5, becomes 1.
         If Not Request.QueryString("lng") Is Nothing Then
-            If Request.QueryString("lng").Length > 0 Then
+            If Request.QueryString("lng").Length > 0 AndAlso IsNumeric(Request.QueryString("lng")) Then
                 If CDbl(Request.QueryString("lng")) = 2 Then
                     Session(GetNameHost) = 2
                 ElseIf CDbl(Request.QueryString("lng")) = 3 Then
