@@ -23,7 +23,9 @@ Public Class Login
             ' With no captcha text in the session, the login is rejected before the database is
             ' queried.
             If Not Session("CaptchaImageText") Is Nothing Then
-                If Request.Form("txtCode") <> Session("CaptchaImageText").ToString() Then
+                Dim captchaText As String = Session("CaptchaImageText").ToString()
+                Session.Remove("CaptchaImageText")
+                If Request.Form("txtCode") <> captchaText Then
                     Response.Write("<script>alert('Mã kiểm tra không hợp lệ. Vui lòng kiểm tra lại thông tin đăng nhập!'); window.location.href='dangnhap.htm'</script>")
                     Return False
                 End If
