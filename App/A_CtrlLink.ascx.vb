@@ -66,7 +66,11 @@ Partial Public Class ControlA_CtrlLink
     Sub GetProduct()
 
         If Request("N") <> "" Then
-            NumPage = CType(Request("N"), Integer)
+            Try
+                NumPage = CType(Request("N"), Integer)
+            Catch ex As Exception
+                NumPage = 10
+            End Try
         Else
             NumPage = 10
         End If
