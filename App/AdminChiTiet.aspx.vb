@@ -177,6 +177,7 @@ Public Class store_solredex1_AdminChiTiet
             HoldPic.Value = ds.Tables(0).Rows(0)("image")
             HoldPic1.Value = ds.Tables(0).Rows(0)("img")
         Catch ex As Exception
+            btnEdit.Disabled = True
         End Try
 
     End Sub
@@ -340,7 +341,11 @@ Public Class store_solredex1_AdminChiTiet
                 Dim cmd As New SqlCommand(strSQL, cConn.Conn)
                 cmd.Parameters.AddWithValue("@sPic", sPic)
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
             End If
 
             Return "OK"
@@ -378,8 +383,11 @@ Public Class store_solredex1_AdminChiTiet
                 cmd = SetData(0, sPic(1))
                 ViewState("New") = "create"
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
 
                 HoldPic.Value = sPic(1)
 
@@ -400,6 +408,12 @@ Public Class store_solredex1_AdminChiTiet
                 tdAler.InnerHtml = "<script>alert('Thêm mới thông tin hoàn tất.')</script>"
             ElseIf ViewState("New") = "" Then
                 cmd = SetData(Request("id"), sPic(1))
+                cmd.Connection.Open()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 If Not sPic(1).Equals("N/A") And HoldPic.Value.Length > 0 And Not HoldPic.Value.Equals("N/A") Then
                     Dim sOldPic As String = PathInFolder(sFolderPic, HoldPic.Value)
                     If sOldPic IsNot Nothing AndAlso File.Exists(sOldPic) Then
@@ -408,9 +422,6 @@ Public Class store_solredex1_AdminChiTiet
 
                 End If
                 HoldPic.Value = sPic(1)
-                cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
 
                 ' Xử lý để cập nhật hình cho ảnh sản phẩm
                 sTemp = FnKH3.UploadPic(txtFile1, sFolderPic, 5, True)
