@@ -44,8 +44,11 @@ Partial Class store_solredex1_AdminQCLeftRight
                     Dim cmd As New SqlCommand(SQL, cConn.Conn)
                     cmd.Parameters.AddWithValue("@id", Request.QueryString("del"))
                     cmd.Connection.Open()
-                    cmd.ExecuteNonQuery()
-                    cmd.Connection.Close()
+                    Try
+                        cmd.ExecuteNonQuery()
+                    Finally
+                        cmd.Connection.Close()
+                    End Try
                     tdTitle.InnerHtml = "Thông Tin Quảng Cáo [xóa]"
                 End If
                 LoadQC()
@@ -79,8 +82,8 @@ Partial Class store_solredex1_AdminQCLeftRight
             For Each dr As DataRow In ds.Tables(0).Rows
                 str += "<tr>"
                 str += "<td align=center>" & dr("position").ToString + "</td>"
-                str += "<td><a href='" & dr("url").ToString + "' target='_blank'>"
-                str += "<img title='" & dr("url").ToString & "' src='" & sUrl & dr("imagetext").ToString & "' width=100 border=0>"
+                str += "<td><a href='" & Server.HtmlEncode(dr("url").ToString) + "' target='_blank'>"
+                str += "<img title='" & Server.HtmlEncode(dr("url").ToString) & "' src='" & sUrl & dr("imagetext").ToString & "' width=100 border=0>"
                 str += "</a></td>"
                 str += "<td align=center width=40><a href='?id=" & Id_store & "&edit=" & dr("id").ToString + "'>Sửa</a></td>"
                 str += "<td align=center width=40><a href='?id=" & Id_store & "&del=" & dr("id").ToString & "'>Xóa</a></td>"
@@ -114,8 +117,8 @@ Partial Class store_solredex1_AdminQCLeftRight
             For Each dr As DataRow In ds.Tables(0).Rows
                 str += "<tr>"
                 str += "<td align=center>" & dr("position").ToString + "</td>"
-                str += "<td><a href='" & dr("url").ToString + "' target='_blank'>"
-                str += "<img title='" & dr("url").ToString & "' src='" & sUrl & dr("imagetext").ToString & "' width=100 border=0>"
+                str += "<td><a href='" & Server.HtmlEncode(dr("url").ToString) + "' target='_blank'>"
+                str += "<img title='" & Server.HtmlEncode(dr("url").ToString) & "' src='" & sUrl & dr("imagetext").ToString & "' width=100 border=0>"
                 str += "</a></td>"
                 str += "<td align=center><a href='?id=" & Id_store & "&edit=" & dr("id").ToString + "'>Sửa</a></td>"
                 str += "<td align=center><a href='?id=" & Id_store & "&del=" & dr("id").ToString & "'>Xóa</a></td>"
@@ -186,8 +189,11 @@ Partial Class store_solredex1_AdminQCLeftRight
             da.Parameters.Add(parameter)
 
             da.Connection.Open()
-            da.ExecuteNonQuery()
-            da.Connection.Close()
+            Try
+                da.ExecuteNonQuery()
+            Finally
+                da.Connection.Close()
+            End Try
 
             LoadQC()
             LoadQC1()
