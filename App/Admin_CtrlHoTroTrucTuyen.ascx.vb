@@ -15,7 +15,7 @@ Partial Public Class store_Admin_CtrlHoTroTrucTuyen
     Public Id_Stores As Integer
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Aler.InnerHtml = ""
+        Alert.InnerHtml = ""
         Id_Stores = 1
 
         FreeTextBox1.Height = Unit.Pixel(200)
@@ -36,7 +36,7 @@ Partial Public Class store_Admin_CtrlHoTroTrucTuyen
 
 
         Catch ex As Exception
-            Ten.Value = "Hiển thị thông tin không hoàn tất.<br>"
+            Alert.InnerHtml = "Hiển thị thông tin không hoàn tất.<br>"
         End Try
     End Sub
 
