@@ -60,8 +60,8 @@ Public Class norbeno_ControlA_CtrlDSBaiHat1
         For Each dr As DataRow In lData.Tables(0).Rows
             mn = mn & "<track>" & vbCr
             mn = mn & "<title>mp3</title>" & vbCr
-            mn = mn & ("<creator>" & dr.Item("title") & "</creator>" & vbCr)
-            mn = mn & ("<location>" & "http://music.example/store/music/" & dr.Item("file") & "</location>" & vbCr)
+            mn = mn & ("<creator>" & System.Security.SecurityElement.Escape(dr.Item("title").ToString) & "</creator>" & vbCr)
+            mn = mn & ("<location>" & "http://music.example/store/music/" & System.Security.SecurityElement.Escape(dr.Item("file").ToString) & "</location>" & vbCr)
             mn = mn & "<image></image>" & vbCr
             mn = mn & "</track>" & vbCr
         Next
@@ -72,6 +72,9 @@ Public Class norbeno_ControlA_CtrlDSBaiHat1
     End Sub
 
     Protected Sub btnSave_ServerClick(sender As Object, e As EventArgs) Handles btnSave.ServerClick
+        If (Id_Stores = 0) Then
+            Exit Sub
+        End If
         Try
             If (Title.Value.Length <= 0) Then
 
