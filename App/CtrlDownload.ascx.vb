@@ -48,7 +48,7 @@ Public Class store_Admin_CtrlDownload
         GetProduct()
     End Sub
     Public Sub GetProduct()
-        If Request("N") <> "" Then NumPage = Request("N") Else NumPage = 10
+        If Request("N") = "" OrElse Not Int32.TryParse(Request("N"), NumPage) Then NumPage = 10
         Dim Data1 As New ArrayList
         strSQL = "select * from tblDownload where id_store=" & Id_Stores & " order by Id desc "
         Data1 = FnPagingKH3.ListView(NumPage, strSQL)
