@@ -21,7 +21,7 @@ Partial Class jallevio_ControlA_CtrlGiaiPhapKT
 
     Sub GetProduct()
         If Request("N") <> "" Then
-            NumPage = Request("N")
+            If Not Integer.TryParse(Request("N"), NumPage) Then NumPage = 10
         Else
             NumPage = 10
         End If
