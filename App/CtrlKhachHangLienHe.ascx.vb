@@ -122,6 +122,7 @@ Partial Public Class ControlA_CtrlKhachHangLienHe
             AddCountPage(dt.Rows.Count, iSelect - 1, iPagesize)
             Return strTr1
         Catch ex As Exception
+            Alert.InnerHtml = "Tải danh sách không hoàn tất."
             Return ""
         End Try
     End Function
@@ -275,10 +276,14 @@ Partial Public Class ControlA_CtrlKhachHangLienHe
     ''' </summary>
     Function ExcuteSQL(ByVal strSQL As String) As String
         Try
-            Dim cmUpdate As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cConn.Conn)
-            cmUpdate.Connection.Open()
-            cmUpdate.ExecuteNonQuery()
-            cmUpdate.Connection.Close()
+            Using cmUpdate As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cConn.Conn)
+                Try
+                    cmUpdate.Connection.Open()
+                    cmUpdate.ExecuteNonQuery()
+                Finally
+                    cmUpdate.Connection.Close()
+                End Try
+            End Using
             Return "OK"
         Catch ex As Exception
             Return "NOTOK"
