@@ -72,7 +72,7 @@ Public Class store_Admin_ctrlDoimatkhau
             tblNew.Columns.Add(New DataColumn("name", GetType(String)))
             tblNew.Columns.Add(New DataColumn("password", GetType(String)))
 
-            iSelect = 1
+            If iSelect < 1 Then iSelect = 1
 
             For Each rowM In tbl.Rows
                 iMaxFrom = iSelect * iPagesize
@@ -92,6 +92,7 @@ Public Class store_Admin_ctrlDoimatkhau
 
             Return sOut
         Catch ex As Exception
+            Alert.InnerHtml = "Tải danh sách không hoàn tất."
             Return ""
         End Try
     End Function
@@ -213,8 +214,8 @@ Public Class store_Admin_ctrlDoimatkhau
     End Function
 
     Public Function ExcuteSQL(ByVal strSQL As String) As String
+        Dim cmd As SqlClient.SqlCommand = Nothing
         Try
-            Dim cmd As SqlClient.SqlCommand
 
             cmd = New SqlClient.SqlCommand(strSQL, cConn.Conn)
             cmd.Connection.Open()
@@ -222,6 +223,7 @@ Public Class store_Admin_ctrlDoimatkhau
             cmd.Connection.Close()
             Return "OK"
         Catch ex As Exception
+            If cmd IsNot Nothing Then cmd.Connection.Close()
             Return "NOTOK"
         End Try
     End Function
@@ -235,7 +237,7 @@ Public Class store_Admin_ctrlDoimatkhau
 
             Return ds
         Catch ex As Exception
-            Return ds
+            Throw
         End Try
 
     End Function
