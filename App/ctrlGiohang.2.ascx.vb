@@ -67,6 +67,7 @@ Public Class store_Admin_ctrlGiohang
             AddCountPage(dtSource.Rows.Count, iSelect - 1, iPagesize)
             Return sTemplate
         Catch ex As Exception
+            Alert.InnerHtml = "Tải danh sách không hoàn tất."
             Return ""
         End Try
     End Function
@@ -83,7 +84,7 @@ Public Class store_Admin_ctrlGiohang
         If iCount <= iPagesize Then
             select2.Items.Add(1)
         Else
-            If (iCount / iPagesize).ToString.IndexOf(".") > 0 Then
+            If (iCount Mod iPagesize) > 0 Then
                 iCount = (iCount \ iPagesize) + 1
             Else
                 iCount = (iCount \ iPagesize)
@@ -222,9 +223,12 @@ Public Class store_Admin_ctrlGiohang
             Dim sqlCmd As New SqlCommand(strSQL, cConn.Conn)
 
 
-            sqlCmd.Connection.Open()
-            sqlCmd.ExecuteNonQuery()
-            sqlCmd.Connection.Close()
+            Try
+                sqlCmd.Connection.Open()
+                sqlCmd.ExecuteNonQuery()
+            Finally
+                sqlCmd.Connection.Close()
+            End Try
             Return "OK"
         Catch ex As Exception
             Return "NOTOK"
