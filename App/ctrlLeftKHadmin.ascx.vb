@@ -179,13 +179,13 @@ Partial Class store_Admin_ctrlLeftKHadmin
     Sub View1(ByVal Id_Stores As Integer)
         Try
             Dim ds As New DataSet
-            ds = New Connector().getDataDS("select * from tblstores", Nothing, False)
-            ' The counter is read from the first row returned. If tblstores is empty, Rows(0)
-            ' throws and "Error" is shown. A stored 41 is written back as 42.
-            Dim iCount As Integer = ds.Tables(0).Rows(0).Item("counter") + 1
             Dim ExeCutesql As Boolean
-            ExeCutesql = New Connector().ExecuteQuery("update tblstores set counter=" & iCount, Nothing, False)
-            iCounter.InnerHtml = "Tổng số lượt: " & iCount + 1
+            ExeCutesql = New Connector().ExecuteQuery("update tblstores set counter=counter+1", Nothing, False)
+            ds = New Connector().getDataDS("select * from tblstores", Nothing, False)
+            ' The counter is increased in the database, then read back from the first row returned.
+            ' If tblstores is empty, Rows(0) throws and "Error" is shown. A stored 41 is written back as 42.
+            Dim iCount As Integer = ds.Tables(0).Rows(0).Item("counter")
+            iCounter.InnerHtml = "Tổng số lượt: " & iCount
         Catch ex As Exception
             iCounter.InnerHtml = "Error"
 
