@@ -68,6 +68,7 @@ Partial Class store_Admin_ctrlQuangcao
             AddCountPage(dtKH.Rows.Count, iSelect - 1, iPagesize)
             Return tmp_str
         Catch ex As Exception
+            Alert.InnerHtml = "Tải danh sách không hoàn tất."
             Return ""
         End Try
     End Function
@@ -83,7 +84,7 @@ Partial Class store_Admin_ctrlQuangcao
             If (iCount <= iPagesize) Then
                 select2.Items.Add(CStr(1))
             Else
-                If ((iCount / iPagesize).ToString.IndexOf(".") > 0) Then
+                If ((iCount Mod iPagesize) > 0) Then
                     iCount = (iCount \ iPagesize) + 1
                 Else
                     iCount = (iCount \ iPagesize)
@@ -203,7 +204,7 @@ Partial Class store_Admin_ctrlQuangcao
             par11.Add(f11)
             f11 = New ArrayList
             f11.Add("@image")
-            f11.Add(SqlDbType.Int)
+            f11.Add(SqlDbType.NVarChar)
             f11.Add(arrResult(1))
             par11.Add(f11)
 
@@ -245,13 +246,15 @@ Partial Class store_Admin_ctrlQuangcao
     End Function
 
     Public Function ExcuteSQL(ByVal strSQL As String) As String
+        Dim cmd As SqlCommand = Nothing
         Try
-            Dim cmd As New SqlCommand(strSQL, cConn.Conn)
+            cmd = New SqlCommand(strSQL, cConn.Conn)
             cmd.Connection.Open()
             cmd.ExecuteNonQuery()
             cmd.Connection.Close()
             ExcuteSQL = "OK"
         Catch ex As Exception
+            If cmd IsNot Nothing AndAlso cmd.Connection IsNot Nothing Then cmd.Connection.Close()
             ExcuteSQL = "NOTOK"
         End Try
     End Function
@@ -314,7 +317,7 @@ Partial Class store_Admin_ctrlQuangcao
             par11.Add(f11)
             f11 = New ArrayList
             f11.Add("@image")
-            f11.Add(SqlDbType.Int)
+            f11.Add(SqlDbType.NVarChar)
             f11.Add(arrResult(1))
             par11.Add(f11)
 
