@@ -32,7 +32,7 @@ Public Class jallevio_ControlA_CtrlThanhVien
     End Sub
 
     Public Sub GetProduct()
-        If Request("N") <> "" Then NumPage = Request("N") Else NumPage = 100
+        If Not Integer.TryParse(Request("N"), NumPage) Then NumPage = 100
         Dim arrCon As New ArrayList
         strSQL = "select * from tblOthers where Status=" & iStatus & " and id_store=" & Id_Stores & " order by Id desc "
         arrCon = FnPagingKH3.ListView(NumPage, strSQL)
