@@ -171,8 +171,11 @@ Public Class ControlA_AdminBannerPage
 
 
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
             LoadQC()
         Catch ex As Exception
             Alert.InnerHtml = "<script>alert('Cập nhật thông tin không hoàn tất.')</script>"
