@@ -70,7 +70,7 @@ Public Class store_Admin_ctrlCTTTPage
             FreeTextBox1.Text = ds.Tables(0).Rows(0).Item("Detail")
             HoldPic.Value = ds.Tables(0).Rows(0).Item("image")
         Catch ex As Exception
-
+            btnEdit.Disabled = True
         End Try
     End Sub
     Sub CreateNewData()
@@ -102,21 +102,27 @@ Public Class store_Admin_ctrlCTTTPage
                 cmmTmp = SetData(0, sPic(1)) 'Commane insert 
                 ViewState("New") = "create"
                 cmmTmp.Connection.Open()
-                cmmTmp.ExecuteNonQuery()
-                cmmTmp.Connection.Close()
+                Try
+                    cmmTmp.ExecuteNonQuery()
+                Finally
+                    cmmTmp.Connection.Close()
+                End Try
                 HoldPic.Value = sPic(1)
                 btnEdit.Disabled = True
 
                 tdAler.InnerHtml = "<script>alert('Thêm mới thông tin hoàn tất.')</script>"
             ElseIf ViewState("New") = "" Then
                 cmmTmp = SetData(CInt(Request("id")), sPic(1)) 'Commen update 
+                cmmTmp.Connection.Open()
+                Try
+                    cmmTmp.ExecuteNonQuery()
+                Finally
+                    cmmTmp.Connection.Close()
+                End Try
                 If Not sPic(1).Equals("N/A") And HoldPic.Value.Length > 0 And Not HoldPic.Value.Equals("N/A") Then
                     If IsInPicFolder(HoldPic.Value) AndAlso IO.File.Exists(sFolderPic & HoldPic.Value) Then IO.File.Delete(sFolderPic & HoldPic.Value)
                 End If
                 HoldPic.Value = sPic(1)
-                cmmTmp.Connection.Open()
-                cmmTmp.ExecuteNonQuery()
-                cmmTmp.Connection.Close()
                 tdAler.InnerHtml = "<script>alert('Chỉnh sửa thông tin hoàn tất.')</script>"
             Else
                 tdAler.InnerHtml = "<script>alert('Bạn hãy chọn lại danh mục sản phẩm để cập nhật thông tin.')</script>"
