@@ -311,6 +311,10 @@ Public Class store_Admin_ctrlLienhe
             Return "OK"
         Catch ex As Exception
             Return "NOTOK"
+        Finally
+            If oCMD IsNot Nothing AndAlso oCMD.Connection IsNot Nothing Then
+                oCMD.Connection.Close()
+            End If
         End Try
     End Function
     ''' <summary>
