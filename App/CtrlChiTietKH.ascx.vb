@@ -261,7 +261,7 @@ Partial Class store_solredex1_CtrlChiTietKH
     ''' This returns the imageL of the first row from dvt_LoadSmallImage, or "" when there is no row
     ''' or any error.
     ''' </summary>
-    Function V2(ByVal Index As Integer) As String
+    Function LoadSmallImage(ByVal Index As Integer) As String
         Dim daProduct As SqlDataAdapter
         Dim dsProduct As DataSet = New DataSet()
         Dim strImageOrg As String = ""
@@ -506,7 +506,7 @@ Partial Class store_solredex1_CtrlChiTietKH
             Dim ds1 As DataSet = New Connector().getDataDS("select * from tblprotype where id_status=" & CInt(ds.Tables(0).Rows(0)("status")), Nothing, False)
             If ds1.Tables(0).Rows(0)("type") = 3 Then
                 aSP.InnerHtml = ds.Tables(0).Rows(0)("name")
-                ImageG = V2(ds.Tables(0).Rows(0)("Id"))
+                ImageG = LoadSmallImage(ds.Tables(0).Rows(0)("Id"))
 
                 Dim St = "<table width='100%'><tr><td align='center' style='padding-left:30px' >"
                 St &= FnKH3.sImage_Flash(ImageG, Id_Stores & "/trangchu/", 511, 414)
@@ -554,7 +554,7 @@ Partial Class store_solredex1_CtrlChiTietKH
             TT &= "</div>"
             TT &= "<div style='clear:both'></div>"
             If iNohinh = 0 Then
-                strUrlZoom = "ZoomPic.aspx?pic=" & V2(ds.Tables(0).Rows(0)("Id"))
+                strUrlZoom = "ZoomPic.aspx?pic=" & LoadSmallImage(ds.Tables(0).Rows(0)("Id"))
                 TT += "<div class='zoom'><A target=_blank href='" & strUrlZoom & "'>Ảnh gốc</a>"
                 Dim str1 As String = Server.MapPath(".") & "/store/" & Id_StoreTemp & "/shop.xml"
                 If Dir(str1) <> "" Then TT &= " <a href='javascript:OpenStore()'>Mua hàng</a>"
@@ -721,9 +721,9 @@ Partial Class store_solredex1_CtrlChiTietKH
             ' The path prefix has no dot, so this is true only when the image name has an
             ' extension; otherwise no image is written.
             If strImage.LastIndexOf(".") > 0 Then
-                strOrg = Id_Stores & "/sanpham/" & V2(DT.Rows(i)("id").ToString())
+                strOrg = Id_Stores & "/sanpham/" & LoadSmallImage(DT.Rows(i)("id").ToString())
                 Dim onmouse As String
-                ' The hover preview is added only when V2 returned a file name with an extension.
+                ' The hover preview is added only when LoadSmallImage returned a file name with an extension.
                 If strOrg.LastIndexOf(".") > 0 Then
                     onmouse = " onmouseover=""ddrivetipMK('<img src=" & strOrg & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
                 Else

@@ -432,7 +432,7 @@ Public Class store_solredex1_CtrlTimKiemKH
             strContentName &= "<td width=100 height=100 class='imaborder'>"
             If DT.Rows(i).Item("image").ToString.ToUpper <> "N/A" Then strImages = Id_Stores & "/sanpham/" & DT.Rows(i).Item("image").ToString
             If strImages.LastIndexOf(".") > 0 Then
-                imagelink = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(i).Item("id").ToString))
+                imagelink = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(i).Item("id").ToString))
                 If imagelink.LastIndexOf(".") > 0 Then
                     strLink = " onmouseover=""ddrivetipMK('<img src=" & imagelink & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
                 Else
@@ -476,7 +476,7 @@ Public Class store_solredex1_CtrlTimKiemKH
         Next i
         Return strContentName
     End Function
-    Function V2(ByVal Index As Integer) As String
+    Function LoadSmallImage(ByVal Index As Integer) As String
         Dim dsProduct As New DataSet()
         Dim tFullImage As String = ""
         Try

@@ -496,7 +496,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             If DT.Rows(j).Item("image").ToString.ToUpper = "N/A" Then
                 img = "store/images/no-pic/np3.gif"
             Else
-                img = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(j).Item("id").ToString))
+                img = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(j).Item("id").ToString))
             End If
 
             HTML += "<div class='item-padding'></div>"
@@ -567,7 +567,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             Throw
         End Try
     End Function
-    Public Function V2(ByVal Index As Integer) As String
+    Public Function LoadSmallImage(ByVal Index As Integer) As String
         Dim dA4 As SqlDataAdapter
         Dim dS4 As New DataSet
 
@@ -703,7 +703,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             HTML += "<div class='item-e-store-list'>"
             HTML += "<table width='100%'>"
             HTML += "<tr>"
-            URLtoImage = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(j).Item("id").ToString))
+            URLtoImage = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(j).Item("id").ToString))
             delete = " onmouseover=""ddrivetipMK('<img src=" + URLtoImage + " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
 
             Dim link As String = "?L=ChiTietSP&DMSP=" & DT.Rows(j).Item("Id_Global") & "&DSSP=" & DT.Rows(j).Item("id")
@@ -746,7 +746,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
         Dim j As Integer = nStart
         While j <= nEnd
             link = "?L=ChiTietSP&L1=Video&DMSP=" & DT.Rows(j).Item("Id_Global") & "&DSSP=" & DT.Rows(j).Item("id")
-            Dim URLtoImage As String = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(j).Item("id").ToString))
+            Dim URLtoImage As String = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(j).Item("id").ToString))
             Dim delete As String = " onmouseover=""ddrivetipMK('<img src=" + URLtoImage + " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
 
             If DT.Rows(j).Item("image").ToString.ToUpper = "N/A" Then
@@ -820,7 +820,7 @@ Partial Class jallevio_Control_ctrlDSSPMenu
             HTML += "<table width='100%'>"
             HTML += "<tr>"
 
-            Dim URLtoImage As String = Id_Stores & "/sanpham/" & V2(CInt(DT.Rows(j).Item("id").ToString))
+            Dim URLtoImage As String = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(j).Item("id").ToString))
             Dim delete As String = " onmouseover=""ddrivetipMK('<img src=" + URLtoImage + " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
             link = "?L=ChiTietSP&DMSP=" & DT.Rows(j).Item("Id_Global") & "&DSSP=" & DT.Rows(j).Item("id")
 

@@ -206,7 +206,7 @@ Partial Class store_solredex1_ctrlHomeKH
                     ImgSource = Id_Stores & "/sanpham/" & ds.Tables(0).Rows(i)("image").ToString
                     Dim sHiddentip As String = ""
                     If ImgSource.LastIndexOf(".") > 0 Then
-                        ImgSource1 = Id_Stores & "/sanpham/" & V2(CInt(ds.Tables(0).Rows(i)("id").ToString))
+                        ImgSource1 = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(ds.Tables(0).Rows(i)("id").ToString))
                         If ImgSource1.LastIndexOf(".") > 0 Then
                             sHiddentip = " onmouseover=""ddrivetipMK('<img src=" & ImgSource1 & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
                         Else
@@ -246,7 +246,7 @@ Partial Class store_solredex1_ctrlHomeKH
         End Try
     End Function
 #End Region
-    Function V2(ByVal Index As Integer) As String
+    Function LoadSmallImage(ByVal Index As Integer) As String
         Dim ds As New DataSet
         Dim sResult As String = ""
         Dim da As SqlDataAdapter

@@ -529,7 +529,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             If DT.Rows(k).Item("image").ToString.ToUpper = "N/A" Then
                 imgPath = "store/images/no-pic/np3.gif"
             Else
-                imgPath = CStr(Id_Stores) & "/sanpham/" & V2(DT.Rows(k).Item("id").ToString)
+                imgPath = CStr(Id_Stores) & "/sanpham/" & LoadSmallImage(DT.Rows(k).Item("id").ToString)
             End If
 
             StrDisplay += "<div class='item-padding'></div>"
@@ -609,7 +609,7 @@ Partial Class store_solredex1_ctrlDSSPKH
                 imgPath = CStr(Id_Stores) & "/sanpham/" & DT.Rows(j).Item("image").ToString
 
                 If imgPath.LastIndexOf(".") > 0 Then
-                    sImageSmall = CStr(Id_Stores) & "/sanpham/" & V2(CInt(DT.Rows(j).Item("id").ToString))
+                    sImageSmall = CStr(Id_Stores) & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(j).Item("id").ToString))
 
                     If sImageSmall.LastIndexOf(".") > 0 Then
                         LinkImage = " onmouseover=""ddrivetipMK('<img src=" & sImageSmall & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
@@ -646,7 +646,7 @@ Partial Class store_solredex1_ctrlDSSPKH
     Private Function QueryValue(ByVal name As String) As String
         Return Server.HtmlEncode(Server.UrlEncode(Request(name)))
     End Function
-    Public Function V2(ByVal Index As Integer) As String
+    Public Function LoadSmallImage(ByVal Index As Integer) As String
         Dim myDataSet As New DataSet
         Dim SmallImage As String = ""
         Try
@@ -779,7 +779,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             StrDisplay += "<table width='100%'>"
             StrDisplay += "<tr>"
 
-            smallImage = CStr(Id_Stores) & "/sanpham/" & V2(CInt(DT.Rows(k).Item("id").ToString))
+            smallImage = CStr(Id_Stores) & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(k).Item("id").ToString))
             LinkImage = " onmouseover=""ddrivetipMK('<img src=" & smallImage & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
             link = "?L=ChiTietSP&DMSP=" & DT.Rows(k).Item("Id_Global") & "&DSSP=" & DT.Rows(k).Item("id")
             StrDisplay += "<td width=100 height=100 class='imaborder'><a " + LinkImage + " href='" & link & "'><img id=" & DT.Rows(k).Item("id") & " border=0 src='" + imgPath + "' width=100 height=100 /></a></td>"
@@ -817,7 +817,7 @@ Partial Class store_solredex1_ctrlDSSPKH
 
             link = "?L=ChiTietSP&L1=Video&DMSP=" & DT.Rows(k).Item("Id_Global") & "&DSSP=" & DT.Rows(k).Item("id")
 
-            smallImage = CStr(Id_Stores) & "/sanpham/" & V2(CInt(DT.Rows(k).Item("id").ToString))
+            smallImage = CStr(Id_Stores) & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(k).Item("id").ToString))
             LinkImage = " onmouseover=""ddrivetipMK('<img src=" & smallImage & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
 
             If DT.Rows(k).Item("image").ToString.ToUpper = "N/A" Then
@@ -893,7 +893,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             StrDisplay += "<table width='100%'>"
             StrDisplay += "<tr>"
 
-            smallImage = CStr(Id_Stores) & "/sanpham/" & V2(CInt(DT.Rows(k).Item("id").ToString))
+            smallImage = CStr(Id_Stores) & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(k).Item("id").ToString))
             LinkImage = " onmouseover=""ddrivetipMK('<img src=" & smallImage & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "
             link = "?L=ChiTietSP&DMSP=" & DT.Rows(k).Item("Id_Global") & "&DSSP=" & DT.Rows(k).Item("id")
             StrDisplay += "<td width=100 height=100 class='imaborder'><a " + LinkImage + " href='" & link & "'><img id=" & DT.Rows(k).Item("id") & " border=0 src='" + imgPath + "' width=100 height=100 /></a></td>"
@@ -1003,7 +1003,7 @@ Partial Class store_solredex1_ctrlDSSPKH
             imgPath = CStr(Id_Stores) & "/sanpham/" & DT.Rows(i).Item("image").ToString
             If imgPath.LastIndexOf(".") > 0 Then
 
-                sImageSmall = CStr(Id_Stores) & "/sanpham/" & FnKH3.V2(Convert.ToInt32(DT.Rows(i).Item("id").ToString))
+                sImageSmall = CStr(Id_Stores) & "/sanpham/" & FnKH3.LoadSmallImage(Convert.ToInt32(DT.Rows(i).Item("id").ToString))
 
                 If sImageSmall.LastIndexOf(".") > 0 Then
                     LinkImage = " onmouseover=""ddrivetipMK('<img src=" & sImageSmall & " width=300 border=0>', 300)""  onmouseout=hideddrivetipMK() "

@@ -928,7 +928,7 @@ public class FnKH3
 			sPic = Id_Stores + "/sanpham/" + DT.Rows[i]["image"].ToString();
 			if (sPic.LastIndexOf(".") > 0)
 			{
-				sPicImg = Id_Stores + "/sanpham/" + V2(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
+				sPicImg = Id_Stores + "/sanpham/" + LoadSmallImage(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
 				if (sPicImg.LastIndexOf(".") > 0)
 				{
 					if (sPicImg.LastIndexOf(".wmv") < 0)
@@ -977,7 +977,7 @@ public class FnKH3
 			display += "<td width=100 height=100 class='imaborder'>"; sPic = Id_Stores + "/sanpham/" + DT.Rows[i]["image"].ToString();
 			if (sPic.LastIndexOf(".") > 0)
 			{
-				sPicImg = Id_Stores + "/sanpham/" + V2(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
+				sPicImg = Id_Stores + "/sanpham/" + LoadSmallImage(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
 				if (sPicImg.LastIndexOf(".") > 0)
 					sLinkMouse = " onmouseover=\"ddrivetipMK('<img src=" + sPicImg + " width=300 border=0>', 300)\"  onmouseout=hideddrivetipMK() ";
 				else sLinkMouse = "";
@@ -1033,7 +1033,7 @@ public class FnKH3
 			display += "<a class='update'>Cập nhật: " + DT.Rows[i]["datecreate"].ToString() + "</a>";
 			display += "</td></tr>";
 			display += "<TR><TD class=imaborderbig colspan='2'>";
-			sPic = Id_Stores + "/sanpham/" + V2(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
+			sPic = Id_Stores + "/sanpham/" + LoadSmallImage(Convert.ToInt32(DT.Rows[i]["id"].ToString()));
 			display += "<a " + sLinkMouse + " href='" + sLinkR + "'>";
 			display += "<img alt='Nhấp vào để xem chi tiết.' border=0 src='" + sPic + "' />";
 			display += "</a>";
@@ -1094,8 +1094,8 @@ public class FnKH3
 		return display;
 	}
 	#endregion SP4
-	#region V2
-	public static string V2(int Index)
+	#region LoadSmallImage
+	public static string LoadSmallImage(int Index)
 	{
 		SqlDataAdapter Cmd = null;
 		DataSet DS = new DataSet();
