@@ -55,7 +55,7 @@ Partial Class store_solredex1_ctrlDichVuKH
     ''' <summary>
     ''' Builds one content block plus a border div per row from SerContent. An empty table gives "".
     ''' </summary>
-    Function Else_(ByVal DS As DataSet) As String
+    Function BuildServiceContent(ByVal DS As DataSet) As String
         Dim col As String = ""
         Dim i As Integer = 0
         For i = 0 To DS.Tables(0).Rows.Count - 1

@@ -189,7 +189,7 @@ Partial Class store_solredex1_ctrlLienHeKH
         Catch ex As Exception
         End Try
     End Sub
-    Public Function LH1() As Integer
+    Public Function SaveContactWithFiles() As Integer
         Try
             Dim sListErr As String = ""
             Dim sListFile As String = ""

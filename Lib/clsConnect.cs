@@ -484,8 +484,8 @@ public class clsConnect
         return Text;
     }
     #endregion
-    #region " Else"
-    public string Else_(DataSet DS)
+    #region " BuildServiceContent"
+    public string BuildServiceContent(DataSet DS)
     {
         //Chuỗi Html được trả về
         string Text = "";

@@ -526,7 +526,7 @@ public class clsConnectKH3
         sText += "</ul>";
         return sText;
     }
-    public string Else_(DataSet DS)
+    public string BuildServiceContent(DataSet DS)
     {
         Int32 i;
         string sText = "";
