@@ -430,7 +430,6 @@ Public Class store_solredex1_CtrlTimKiemKH
             strContentName &= "<div class='item-e-store-list'>"
             strContentName &= "<table width='100%'><tr>"
             strContentName &= "<td width=100 height=100 class='imaborder'>"
-            If DT.Rows(i).Item("image").ToString.ToUpper <> "N/A" Then strImages = Id_Stores & "/sanpham/" & DT.Rows(i).Item("image").ToString
             If strImages.LastIndexOf(".") > 0 Then
                 imagelink = Id_Stores & "/sanpham/" & LoadSmallImage(CInt(DT.Rows(i).Item("id").ToString))
                 If imagelink.LastIndexOf(".") > 0 Then
