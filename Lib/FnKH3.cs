@@ -744,6 +744,8 @@ public class FnKH3
 	#endregion DisplayTotalRec
 
 	#region UploadPic
+	// Files of these types the web server runs, or reads as its settings, so no upload is saved as one.
+	static readonly string[] ServerPageTypes = { ".aspx", ".asmx", ".ashx", ".asax", ".ascx", ".axd", ".svc", ".rem", ".soap", ".master", ".config", ".asp" };
 	public static string UploadPic(HtmlInputFile objFile, string sFolder, double iMaxSize, bool bRename)
 	{
 		if ((objFile.Value.Length <= 0))
@@ -768,7 +770,9 @@ public class FnKH3
 			{
 				fileName = fileName.Replace(":", "") + objFile.Value.Substring(objFile.Value.IndexOf("."));
 				fullName = sFolder + fileName;
-				if (File.Exists(fullName))
+				if (Array.IndexOf(ServerPageTypes, Path.GetExtension(fileName).ToLowerInvariant()) >= 0)
+					sResults = "Tập tin upload không hợp lệ.";
+				else if (File.Exists(fullName))
 				{
 					if (!bRename)
 					{
@@ -822,7 +826,9 @@ public class FnKH3
 			{
 				fileName = fileName.Replace(":", "") + objFile.Value.Substring(objFile.Value.IndexOf("."));
 				fullName = sFolder + fileName;
-				if (File.Exists(fullName))
+				if (Array.IndexOf(ServerPageTypes, Path.GetExtension(fileName).ToLowerInvariant()) >= 0)
+					sResults = "Tập tin upload không hợp lệ.";
+				else if (File.Exists(fullName))
 				{
 					if (!bRename)
 					{

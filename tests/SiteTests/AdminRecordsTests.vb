@@ -154,6 +154,9 @@ Public Class AdminRecordsTests
         Dim id = CInt(Scalar("select id from tblDownload where title = @p0 and [file] = @p1 and id_store = 1", title, file))
         Assert.Equal("nội dung", Fetch(NewBrowser(), "upload/" & file))
         Assert.Contains(title, Fetch(admin, Adm & "DOWNLOAD"))
+        Dim page = Unique("bg") & ".aspx" ' a type the server runs is not saved
+        Assert.Contains("Tập tin upload không hợp lệ.", Save(admin, Adm & "DOWNLOAD1", "btnSave", {"Title", title}, page))
+        Assert.Equal(0, Scalar("select count(*) from tblDownload where [file] = @p0", page))
 
         Assert.Contains(Done, Save(admin, Adm & "DOWNLOAD1&Id=" & id, "btnSave", {"Title", title & "b"}))
         Assert.Equal(file, CStr(Scalar("select [file] from tblDownload where id = @p0 and title = @p1", id, title & "b")))
