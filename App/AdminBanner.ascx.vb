@@ -39,7 +39,7 @@ Public Class ControlA_AdminBannerPage
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            Id_store = 1
+            If Session("IdAdmin") IsNot Nothing Then Id_store = 1
 
             If Id_store = 0 Then
                 Response.Write("Thông tin không hợp lệ.")

@@ -14,7 +14,7 @@ Partial Class store_solredex1_AdminQCLeftRight
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Alert.InnerHtml = ""
         Try
-            Id_store = 1
+            If Session("IdAdmin") IsNot Nothing Then Id_store = 1
             If Id_store = 0 Then
                 Response.Write("Thông tin không hợp lệ.")
                 form1.Visible = False

@@ -105,6 +105,7 @@ Public Class AdminContentTests
         Assert.Contains(url, Text(GetPage(NewBrowser(), "Index.aspx")))
         GetPage(browser, "ControlA/AdminQCLeftRight.aspx?del=" & id)
         Assert.DoesNotContain(url, Text(GetPage(NewBrowser(), "Index.aspx")))
+        Assert.Contains("Thông tin không hợp lệ.", Text(GetPage(NewBrowser(), "ControlA/AdminQCLeftRight.aspx"))) ' no login
     End Sub
 
     <Fact>
@@ -115,6 +116,7 @@ Public Class AdminContentTests
         Post(browser, "ControlA/AdminBanner.aspx", "File1", Gif, pairs:={"txtSTT", "1", "ddlLoai", "0", "txtName", url, "btnSave", "Lưu"})
         Dim image = CStr(Scalar("select imagetext from tblLeftRight where url = @p0 and LR = 2", url))
         Assert.Contains("<a href='" & url & "' target='_blank'><img  src='1/trangchu/" & image & "'", Text(GetPage(NewBrowser(), "Index.aspx?L=GT")))
+        Assert.Contains("Thông tin không hợp lệ.", Text(GetPage(NewBrowser(), "ControlA/AdminBanner.aspx"))) ' no login
     End Sub
 
     <Fact>
