@@ -10,15 +10,15 @@
 <div id="divKH" runat="server">
   <div id="div1" runat="server"></div>
   <asp:DataList ID="DataList1" runat="server" DataKeyField="id" OnEditCommand="Edit_Command" OnCancelCommand="Cancel_Command" OnUpdateCommand="Update_Command" OnDeleteCommand="Delete_Command" Width="754">
-    <HeaderTemplate>Tên đăng nhập / Mật khẩu</HeaderTemplate>
+    <HeaderTemplate>Tên đăng nhập</HeaderTemplate>
     <ItemTemplate>
-      <b><%# Eval("name") %></b> - <%# Eval("password") %>
+      <b><%# Eval("name") %></b>
       <asp:Button ID="btnEdit" runat="server" CommandName="edit" Text="Sửa" />
       <asp:Button ID="btnDelete" runat="server" CommandName="delete" Text="Xóa" OnClientClick="return confirm('Bạn có chắc chắn muốn xóa?');" />
     </ItemTemplate>
     <EditItemTemplate>
       <asp:TextBox ID="name1" runat="server" Text='<%# Eval("name") %>' MaxLength="50" />
-      <asp:TextBox ID="pass1" runat="server" Text='<%# Eval("password") %>' MaxLength="50" />
+      <asp:TextBox ID="pass1" runat="server" TextMode="Password" MaxLength="50" />
       <asp:Button ID="btnUpdate" runat="server" CommandName="update" Text="Cập nhật" />
       <asp:Button ID="btnCancel" runat="server" CommandName="cancel" Text="Hủy" />
     </EditItemTemplate>

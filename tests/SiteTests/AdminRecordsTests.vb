@@ -118,7 +118,8 @@ Public Class AdminRecordsTests
         Dim id = -100000 - New Random().Next(100000)
         Scalar("set identity_insert tblLogin on; insert into tblLogin (id, name, password) values (@p0, @p1, 'matkhau6'); set identity_insert tblLogin off", id, name)
         page = Fetch(admin, Adm & "DMK")
-        Assert.Contains("<b>" & name & "</b> - matkhau6", page)
+        Assert.Contains("<b>" & name & "</b>", page)
+        Assert.DoesNotContain("matkhau6", page)
         page = Submit(admin, Adm & "DMK", page, {Control(page, "btnEdit", name), "Sửa"})
         Dim edit = {Control(page, "btnUpdate"), "x", Control(page, "name1"), name & "b", Control(page, "pass1"), "abcd"}
         Assert.Contains("Mật khẩu phải 5 ký tự trở lên .", Submit(admin, Adm & "DMK", page, edit))
