@@ -111,7 +111,7 @@ Public Class store_Admin_ctrlGiohang1
             select2.Items.Add(1)
         Else
             Dim iLeft As Double = iCount / iPagesize
-            Dim dBinary As Double = iLeft.ToString.IndexOf(".")
+            Dim dBinary As Double = iLeft.ToString(System.Globalization.CultureInfo.InvariantCulture).IndexOf(".")
             If dBinary > 0 Then
                 iCount = iCount \ iPagesize + 1
             Else
@@ -194,8 +194,12 @@ Public Class store_Admin_ctrlGiohang1
     Public Function DeleteTextXML(ByVal Index As Integer) As String
         Try
             Dim data As New Connector
-            If data.ExecuteQuery("delete tblcategorystore where id_global=" & Index, Nothing, False) Then
-                If data.ExecuteQuery("delete tblglobal where id=" & Index, Nothing, False) Then Return "ok" Else Return "not ok"
+            Dim Params As New ArrayList
+            Dim Param As New ArrayList
+            Param.Add("@id") : Param.Add(SqlDbType.Int) : Param.Add(Index)
+            Params.Add(Param)
+            If data.ExecuteQuery("delete tblshoppingcard where id=@id", Params, False) Then
+                Return "ok"
             Else
                 Return "not ok"
             End If
