@@ -14,6 +14,9 @@ Partial Class store_solredex1_CtrlChiTietKH
 
     Dim strSQL As String
     Dim ID_Products, ID_DMSP
+    ' Held while an order is read into and written back to shop.xml, so that two orders sent at the same
+    ' time are both kept.
+    Private Shared ReadOnly ShopFileLock As New Object
     Public Id_Parents As Integer
     Public Id_Stores As Integer
     Public Id_Global As Integer
@@ -401,36 +404,37 @@ Partial Class store_solredex1_CtrlChiTietKH
                     Dim xmlFile As String = Server.MapPath(".") & "/store/" & Id_StoreTemp & "/shop.xml"
                     ' Without this store's shop.xml nothing is written and no message is shown,
                     ' because the exit happens before the iError messages.
-                    If Dir(xmlFile) <> "" Then ds.ReadXml(xmlFile) Else Exit Sub
+                    SyncLock ShopFileLock
+                        If Dir(xmlFile) <> "" Then ds.ReadXml(xmlFile) Else Exit Sub
 
-                    drNew = ds.Tables("shop").NewRow()
-                    ' Ids continue from the id of the file's last row, not the largest id, and
-                    ' only when two or more rows exist. Example: last row id 7 gives the new row
-                    ' id 8.
-                    If ds.Tables("shop").Rows.Count > 1 Then
-                        iID = ds.Tables("shop").Rows(ds.Tables("shop").Rows.Count - 1)("id")
-                        drNew("id") = iID + 1
-                    Else
-                        drNew("id") = 1
-                    End If
-                    Dim PageMetasTitle As String = ""
-                    strUrl = ""
+                        drNew = ds.Tables("shop").NewRow()
+                        ' Ids continue from the id of the file's last row, not the largest id, and
+                        ' start at 1 in an empty file. Example: last row id 7 gives the new row id 8.
+                        If ds.Tables("shop").Rows.Count > 0 Then
+                            iID = ds.Tables("shop").Rows(ds.Tables("shop").Rows.Count - 1)("id")
+                            drNew("id") = iID + 1
+                        Else
+                            drNew("id") = 1
+                        End If
+                        Dim PageMetasTitle As String = ""
+                        strUrl = ""
 
-                    strUrl += "?L=ChiTietSP&DMSP=" & Request("DMSP") & "&DSSP=" & Request("DSSP")
-                    PageMetasTitle = "<a href='" & strUrl & "' target='_blank' style='color:#0000FF;font-weight:bold'>" & GetNamePro() & "</a>"
-                    ' The whole anchor is HTML-encoded, so the file stores it as escaped text; it
-                    ' has to be decoded again to render as a link.
-                    drNew("namepro") = Server.HtmlEncode(PageMetasTitle)
-                    drNew("countpro") = Me.txtSLg.Value
-                    drNew("date") = DateTime.Now
-                    drNew("name") = Server.HtmlEncode(Me.txtName.Value)
-                    drNew("address") = Server.HtmlEncode(Me.txtAddress.Value)
-                    drNew("phone") = Server.HtmlEncode(Me.txtTel.Value)
-                    drNew("email") = Server.HtmlEncode(Me.txtEmail.Value)
-                    drNew("content") = Server.HtmlEncode(Me.txtMessage.Value)
-                    ds.Tables("shop").Rows.Add(drNew)
-                    ' WriteXml rewrites the entire file with every row, old and new.
-                    ds.WriteXml(xmlFile)
+                        strUrl += "?L=ChiTietSP&DMSP=" & Request("DMSP") & "&DSSP=" & Request("DSSP")
+                        PageMetasTitle = "<a href='" & strUrl & "' target='_blank' style='color:#0000FF;font-weight:bold'>" & GetNamePro() & "</a>"
+                        ' The whole anchor is HTML-encoded, so the file stores it as escaped text; it
+                        ' has to be decoded again to render as a link.
+                        drNew("namepro") = Server.HtmlEncode(PageMetasTitle)
+                        drNew("countpro") = Me.txtSLg.Value
+                        drNew("date") = DateTime.Now
+                        drNew("name") = Server.HtmlEncode(Me.txtName.Value)
+                        drNew("address") = Server.HtmlEncode(Me.txtAddress.Value)
+                        drNew("phone") = Server.HtmlEncode(Me.txtTel.Value)
+                        drNew("email") = Server.HtmlEncode(Me.txtEmail.Value)
+                        drNew("content") = Server.HtmlEncode(Me.txtMessage.Value)
+                        ds.Tables("shop").Rows.Add(drNew)
+                        ' WriteXml rewrites the entire file with every row, old and new.
+                        ds.WriteXml(xmlFile)
+                    End SyncLock
                     iError = 2
                     ' Removing the code after a successful write means a second Send needs a fresh
                     ' code. Until then it stops at the "Hãy tạo lại mã kiểm tra." branch, so one

@@ -16,6 +16,9 @@ Partial Class store_solredex1_CtrlMuaHangKH
     Private Id_Stores As Integer
     Private sShoppingCard As String = ""
     Private sNameStore As String = ""
+    ' Held from a contact's insert until its lines are saved, so that GetMaxContact reads that contact's id
+    ' and not the id of a contact another buyer sends at the same time.
+    Private Shared ReadOnly OrderLock As New Object
     Dim iLanguage As Integer = 0, idEng As Integer = 0
     Dim iMenuL As Integer = 0, iMenuTop As Integer = 0, iMenuBottom As Integer = 0, iUrl As Integer = 0
     Dim sDichVu As String = "", sLienHe As String = "", sthongtinCTy As String = ""
@@ -366,10 +369,12 @@ Partial Class store_solredex1_CtrlMuaHangKH
             Dim iResult As Integer
             ' The match is exact and case-sensitive.
             If txtK.Text = Session("CaptchaImageText").ToString Then
-                iResult = SetData1()
-                If iResult = 2 Then
-                    SaveShoppingCard(GetMaxContact())
-                End If
+                SyncLock OrderLock
+                    iResult = SetData1()
+                    If iResult = 2 Then
+                        SaveShoppingCard(GetMaxContact())
+                    End If
+                End SyncLock
                 ' The code is dropped after any matching attempt, so a resubmission needs a new
                 ' code. A mismatch keeps the code so the buyer can retry.
                 Session.Remove("CaptchaImageText")
