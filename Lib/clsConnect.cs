@@ -602,10 +602,10 @@ public class clsConnect
          
         for (j = 0; j <= DS.Tables[0].Rows.Count - 1; j++)
         {
-            imgSmail = DS.Tables[0].Rows[j]["images"].ToString().ToUpper();
+            imgSmail = DS.Tables[0].Rows[j]["ImageS"].ToString().ToUpper();
             if (!imgSmail.Equals("N/A"))
             {
-                imgSmail = "../" + DS.Tables[0].Rows[j]["idStore"] + "/" + System.Configuration.ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[j]["images"];
+                imgSmail = "../" + DS.Tables[0].Rows[j]["idStore"] + "/" + System.Configuration.ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[j]["ImageS"];
                 strWh = sPath.Replace("solredex1", "");
                 String strWidthHeight = "";
                 strWidthHeight = strWh + "/" + DS.Tables[0].Rows[j]["idStore"] + "/" + System.Configuration.ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[j]["imageL"];

@@ -636,10 +636,10 @@ public class clsConnectKH3
 
         for (i = 0; i <= DS.Tables[0].Rows.Count - 1; i++)
         {
-            images = DS.Tables[0].Rows[i]["images"].ToString().ToUpper();
+            images = DS.Tables[0].Rows[i]["ImageS"].ToString().ToUpper();
             if (!(images).Equals("N/A"))
             {
-                images = "../" + DS.Tables[0].Rows[i]["IDStore"].ToString() + "/" + ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[i]["images"];
+                images = "../" + DS.Tables[0].Rows[i]["IDStore"].ToString() + "/" + ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[i]["ImageS"];
                 Path1 = sPath.Replace("solredex1", "");
                 Path2 = "";
                 Path2 = Path1 + "/" + DS.Tables[0].Rows[i]["idStore"].ToString() + "/" + ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[i]["ImageL"].ToString();

@@ -86,7 +86,7 @@ public class clsFind
                 if (!strImage.Equals("N/A"))
                 {
                     strLinkSup = "../store/" + DS.Tables[0].Rows[i]["Id_Store"].ToString() + "/" + ConfigurationManager.AppSettings["product"] + "/" +
-                                DS.Tables[0].Rows[i]["images"];
+                                DS.Tables[0].Rows[i]["imageS"];
 
                     strCells += "<TD id=img" + Id_Color + " onMouseOver=\"ChangeImage('img" + Id_Color + "')\"" 
                                     + " Style = 'BORDER-LEFT-COLOR: #999999; BORDER-BOTTOM-COLOR: #999999; BORDER-TOP-COLOR: #999999; BORDER-COLLAPSE: collapse; BORDER-RIGHT-COLOR: #999999' width=30 height=30>";

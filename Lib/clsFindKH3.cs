@@ -92,7 +92,7 @@ public class clsFindKH3
             tk = DS.Tables[0].Rows[i]["imageS"].ToString().ToUpper();
             if (!(tk.Equals("N/A")))
             {
-                linkthuaa = "../store/" + DS.Tables[0].Rows[i]["Id_Store"].ToString() + "/" + System.Configuration.ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[i]["images"];
+                linkthuaa = "../store/" + DS.Tables[0].Rows[i]["Id_Store"].ToString() + "/" + System.Configuration.ConfigurationManager.AppSettings["product"] + "/" + DS.Tables[0].Rows[i]["imageS"];
                 textall = textall + "<TD id=img" + SL + " onMouseOver=\"ChangeImage('img" + SL + "')\" Style = 'BORDER-LEFT-COLOR: #999999; BORDER-BOTTOM-COLOR: #999999; BORDER-TOP-COLOR: #999999; BORDER-COLLAPSE: collapse; BORDER-RIGHT-COLOR: #999999' width=30 height=30>";
                 textall = textall + "<img src='" + linkthuaa + "' width=56 height=56 class='border-item' />";
                 SL = SL + 1;
