@@ -236,7 +236,7 @@ public class StorePageBuilder
 			    strShow = strShow + "><img alt='' src='" + @strpic1 + "' hspace=5 align=left class='im-border' width=53 height=38 /></a>";
 			    strShow = strShow + "<a href=?L=ChiTietTT&DMTT=@&DSTT=" + ds.Tables["Table"].Rows[0]["id"].ToString() 
 			    + " class='organre'><b >" + HttpUtility.HtmlEncode(ds.Tables["Table"].Rows[0]["Title"].ToString()) + "</b></a><br />";				
-			    strShow = strShow + "<a>" + ds.Tables["Table"].Rows[0]["ShortContent"].ToString() + "</a>";						    		    
+			    strShow = strShow + "<a>" + HttpUtility.HtmlEncode(ds.Tables["Table"].Rows[0]["ShortContent"].ToString()) + "</a>";						    		    
 			    
 			    strShow = strShow + "</p>";			    			    
 			    strShow = strShow +	"<div class='link-more' >";
