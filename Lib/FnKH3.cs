@@ -10,13 +10,15 @@ using System.Web.UI.WebControls;
 
 public class FnKH3
 {
-	public static string sTrangchu = "";
-	public static string sGioithieu = "";
-	public static string sDichVu = "";
-	public static string sTintuc = "";
-	public static string sKhuyenmai = "";
-	public static string sDaily = "";
-	public static string sLienHe = "";
+	// One set per thread, so that a request does not read the labels that GetDataXML sets for another
+	// store's request at the same time.
+	[ThreadStatic] public static string sTrangchu;
+	[ThreadStatic] public static string sGioithieu;
+	[ThreadStatic] public static string sDichVu;
+	[ThreadStatic] public static string sTintuc;
+	[ThreadStatic] public static string sKhuyenmai;
+	[ThreadStatic] public static string sDaily;
+	[ThreadStatic] public static string sLienHe;
 
 	#region GetDataXML
 	public const int SanPhamNoiBat = 6;
@@ -272,6 +274,7 @@ public class FnKH3
 				sH = oBitmap.Height;
 				sW = oBitmap.Width;
 			}
+			oBitmap.Dispose();
 			return "<img id=imgTitle src='" + sPic + "' width=" + sW + " height=" + sH + " class='im-border' />";
 		}
 		catch (Exception)
