@@ -72,8 +72,8 @@ Partial Class Control_ctrlHeaderKH
 
     ''' <summary>
     ''' Splits the column value on "_". With exactly three parts, element 2 becomes the whole value.
-    ''' If element 0 is not numeric, element 1 becomes element 0 without its first character. For
-    ''' example, "a960_104_x.jpg" gives "a960", "960", "a960_104_x.jpg". The function returns
+    ''' If element 0 is not numeric, it loses its first character. For
+    ''' example, "a960_104_x.jpg" gives "960", "104", "a960_104_x.jpg". The function returns
     ''' Nothing when there is no row, and a single "error" element on failure.
     ''' </summary>
     Public Function Banner(ByVal SQL As String, ByVal sName As String) As Array
@@ -85,7 +85,7 @@ Partial Class Control_ctrlHeaderKH
                 arrBanner = Microsoft.VisualBasic.Strings.Split(stringValue, "_")
                 If arrBanner.Length = 3 Then
                     If Not IsNumeric(arrBanner(0)) Then
-                        arrBanner(1) = arrBanner(0).ToString.Substring(1, arrBanner(0).ToString.Length - 1)
+                        arrBanner(0) = arrBanner(0).ToString.Substring(1, arrBanner(0).ToString.Length - 1)
                     End If
                     arrBanner(2) = Ds.Tables(0).Rows(0).Item(sName).ToString()
                 Else
