@@ -77,10 +77,10 @@ Public Class StorefrontShopTests
         Assert.Contains("日期: ", Text(GetPage(browser, "Index.aspx?lng=3")))
         Assert.Contains(vietnamese, Text(GetPage(browser, "Index.aspx?lng=1")))
         ' Pages that failed before (a broken view state) leave the next refusals on their threads whole.
-        Dim broken = Enumerable.Range(0, 40).Select(Function(i) NewBrowser().PostAsync("Index.aspx",
-            New FormUrlEncodedContent(New Dictionary(Of String, String) From {{"__VIEWSTATE", "x"}}))).ToArray()
-        Task.WaitAll(broken)
-        Assert.All(broken, Sub(t) Assert.Equal(HttpStatusCode.InternalServerError, t.Result.StatusCode))
+        For i = 1 To 40
+            Dim broken = PostForm(NewBrowser(), "Index.aspx", New Dictionary(Of String, String) From {{"__VIEWSTATE", "x"}})
+            Assert.Equal(HttpStatusCode.InternalServerError, broken.StatusCode)
+        Next
         For i = 1 To 25
             For Each key In {"lng", "N", "Page", "DMSP"}
                 Assert.StartsWith("Đường dẫn không hợp lệ.", Text(GetPage(NewBrowser(), "Index.aspx?L=DMSP&" & key & "=1x")))
